@@ -2404,7 +2404,7 @@ Public Class mFrmSK3003
 
 
             '仕入先'
-            If gudt項目Data(C_仕入先).mintFlag = 1 Then
+            If gudt項目Data(C_仕入先).mintFlag <> 0 Then
                 If gudt項目Data(C_仕入先).mintFlag = 10 Or gudt項目Data(C_仕入先).mintFlag = 11 Then
                     sub仕入先_範囲_To_集計()
                 Else
@@ -2421,7 +2421,7 @@ Public Class mFrmSK3003
             End If
 
             'メーカー'
-            If gudt項目Data(C_メーカー).mintFlag = 1 Then
+            If gudt項目Data(C_メーカー).mintFlag <> 0 Then
                 If gudt項目Data(C_メーカー).mintFlag = 10 Or gudt項目Data(C_メーカー).mintFlag = 11 Then
                     subメーカー_範囲_To_集計()
                 Else

@@ -1,0 +1,10 @@
+#!/bin/bash
+# Sets everything up (scripts/setup.sh), builds the tests and runs every test under Xvfb.
+set -e
+cd "$(dirname "$0")/.."
+bash scripts/setup.sh
+dotnet build tests/Tests.vbproj -nologo -v q
+export MONO_IOMAP=all
+# The runner is copied beside the program and runs in-process, so that the program finds INI\ there.
+xvfb-run -a mono tests/bin/Debug/net48/nunit3-console.exe tests/bin/Debug/net48/Tests.dll \
+  --inprocess --noresult --labels=Before
