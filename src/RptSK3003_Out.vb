@@ -862,8 +862,9 @@ Public Class RptSK3003_Out
         Dim objFind(1) As Object
         Dim mFindRow As DataRow
 
-        ' The key comes from mRow_Main, not from the footer, so it is whatever row FetchData
-        ' stored last.
+        ' FetchData has already read the first row of the next group when the footer formats, so
+        ' mRow_Main is set back to the group's last detail row, whose key the detail boxes still hold.
+        mRow_Main = gdtbMain.Rows.Find(New Object() {CInt(Mid(txtTENPO_KEY.Text, 1, 3)), CInt(Mid(txtTENPO_KEY.Text, 4, 5)), CInt(txtMAKER_CD.Text)})
         objFind(0) = mRow_Main.Item("GRUP")
         objFind(1) = mRow_Main.Item("TENPO")
 

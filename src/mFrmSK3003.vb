@@ -304,6 +304,8 @@ Public Class mFrmSK3003
 
         '画面定義'
         subXml_画面定義_Read()
+        ' A bad definition file has closed the form, and FormClosed has released the objects.
+        If gobjCommDB Is Nothing Then Exit Sub
 
         '期首取得'
 
@@ -336,6 +338,9 @@ Public Class mFrmSK3003
     ''' the dialog returns.
     ''' </summary>
     Private Sub FrmSK3003_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+
+        ' Mono still shows a form that was closed during Load.
+        If gFrmプリント範囲 Is Nothing Then Exit Sub
 
         AddHandler gFrmプリント範囲.Frmプリント範囲_ShownGo, AddressOf gFrmプリント範囲_ShownGo
         AddHandler gFrmプリント範囲.Frmプリント範囲_Out, AddressOf gFrmプリント範囲_Out
@@ -474,6 +479,8 @@ Public Class mFrmSK3003
 
         gFrmプリント範囲.ShowDialog()
 
+        ' Mono does not close a disabled form.
+        Me.Enabled = True
         Me.Close()
 
     End Sub
@@ -548,6 +555,7 @@ Public Class mFrmSK3003
                     End If
                 End With
                 objFile.Close()
+                Me.Enabled = True
                 Me.Close()
                 Exit Sub
 

@@ -23,13 +23,13 @@ Public Class StartTests
                        End Function)
         wRun.Run()
 
-        Assert.That(wRun.Done, Is.True)
-        Assert.That(wstrCaption, Is.EqualTo("SK3003ﾌﾞﾗﾝﾄﾞ別売上ﾗﾝｷﾝｸﾞ"))
+        Assert.That(wRun.Done, [Is].True)
+        Assert.That(wstrCaption, [Is].EqualTo("SK3003ﾌﾞﾗﾝﾄﾞ別売上ﾗﾝｷﾝｸﾞ"))
         Assert.That(wstrHeader(0), Does.StartWith("ﾌﾞ ﾗ ﾝ ﾄﾞ"))
-        Assert.That(wstrHeader(4), Is.EqualTo("1"))
-        Assert.That(wstrHeader(6), Is.EqualTo("1"))
-        Assert.That(wstrHeader(8), Is.EqualTo("00001"))
-        Assert.That(wRun.Messages, Is.Empty)
+        Assert.That(wstrHeader(4), [Is].EqualTo("1"))
+        Assert.That(wstrHeader(6), [Is].EqualTo("1"))
+        Assert.That(wstrHeader(8), [Is].EqualTo("00001"))
+        Assert.That(wRun.Messages, [Is].Empty)
     End Sub
 
     <Test>
@@ -42,7 +42,7 @@ Public Class StartTests
                            Return True
                        End Function)
         wRun.Run()
-        Assert.That(IO.File.Exists(gstrDefFile), Is.True)
+        Assert.That(IO.File.Exists(gstrDefFile), [Is].True)
 
         Dim wstrDef As String = IO.File.ReadAllText(gstrDefFile, gencSJIS)
         IO.File.WriteAllText(gstrDefFile, wstrDef.Replace("ﾌﾞ ﾗ ﾝ ﾄﾞ 別 売 上 ﾗ ﾝ ｷ ﾝ ｸﾞ", "ﾌﾞﾗﾝﾄﾞ順位表"), gencSJIS)
@@ -54,7 +54,7 @@ Public Class StartTests
                            Return True
                        End Function)
         wRun.Run()
-        Assert.That(wstrCaption, Is.EqualTo("SK3003ﾌﾞﾗﾝﾄﾞ順位表"))
+        Assert.That(wstrCaption, [Is].EqualTo("SK3003ﾌﾞﾗﾝﾄﾞ順位表"))
     End Sub
 
     <Test>
@@ -67,8 +67,8 @@ Public Class StartTests
                            Return False
                        End Function)
         wRun.Run(15)
-        Assert.That(wRun.Messages, Is.EqualTo(New String() {"画面定義ファイルに誤りがあります。"}))
-        Assert.That(wblnShown, Is.False)
+        Assert.That(wRun.Messages, [Is].EqualTo(New String() {"画面定義ファイルに誤りがあります。"}))
+        Assert.That(wblnShown, [Is].False)
     End Sub
 
 End Class

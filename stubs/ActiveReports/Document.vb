@@ -7,7 +7,7 @@ Namespace DataDynamics.ActiveReports
     ''' <summary>One thing drawn on a page.</summary>
     Public MustInherit Class PageItem
         Friend MustOverride Function CloneAt(ByVal sngDX As Single, ByVal sngDY As Single) As PageItem
-        ''' <summary>Draws the item; the Graphics must measure in points (PageUnit Point).</summary>
+        ''' <summary>Draws the item in world units of points (see Page.Draw).</summary>
         Public MustOverride Sub Draw(ByVal g As Graphics)
     End Class
 
@@ -87,7 +87,7 @@ Namespace DataDynamics.ActiveReports
         Public Overrides Sub Draw(ByVal g As Graphics)
             If Text = "" Then Exit Sub
             Dim wStyle As FontStyle = If(FontBold, FontStyle.Bold, FontStyle.Regular)
-            Using wFont As New Font(FontName, FontSize, wStyle, GraphicsUnit.Point),
+            Using wFont As New Font(FontName, FontSize, wStyle, GraphicsUnit.Pixel),
                   wBrush As New SolidBrush(ForeColor),
                   wFormat As New StringFormat(StringFormatFlags.NoWrap Or StringFormatFlags.NoClip)
                 Select Case Alignment
@@ -123,7 +123,11 @@ Namespace DataDynamics.ActiveReports
             End Get
         End Property
 
-        ''' <summary>Draws the page on a Graphics that measures in points.</summary>
+        ''' <summary>
+        ''' Draws the page on a Graphics whose world unit is the point: the caller sets PageUnit
+        ''' Pixel and a scale transform of (device dots per inch / 72), see ToBitmap and Print. Fonts
+        ''' are made in pixel units so that the transform scales them like everything else.
+        ''' </summary>
         Public Sub Draw(ByVal g As Graphics)
             For Each wItem As PageItem In mlstItems
                 wItem.Draw(g)
@@ -175,7 +179,8 @@ Namespace DataDynamics.ActiveReports
             wBitmap.SetResolution(sngDpi, sngDpi)
             Using g As Graphics = Graphics.FromImage(wBitmap)
                 g.Clear(Color.White)
-                g.PageUnit = GraphicsUnit.Point
+                g.PageUnit = GraphicsUnit.Pixel
+                g.ScaleTransform(sngDpi / 72.0!, sngDpi / 72.0!)
                 g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
                 g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                 Draw(g)
@@ -280,7 +285,14 @@ Namespace DataDynamics.ActiveReports
                     Sub(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs)
                         If intNext < mlstPages.Count Then
                             Dim g As Graphics = e.Graphics
-                            g.PageUnit = GraphicsUnit.Point
+                            ' World unit: the point. Mono prints on a surface that measures in
+                            ' points whatever DpiX says; elsewhere a pixel is a printer dot.
+                            If Type.GetType("Mono.Runtime") Is Nothing Then
+                                g.PageUnit = GraphicsUnit.Pixel
+                                g.ScaleTransform(g.DpiX / 72.0!, g.DpiY / 72.0!)
+                            Else
+                                g.PageUnit = GraphicsUnit.Point
+                            End If
                             mlstPages(intNext).Draw(g)
                         End If
                         intNext += 1
