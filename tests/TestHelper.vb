@@ -13,7 +13,7 @@ Public Module TestHelper
     ''' <summary>Puts the common settings file back, pointing at the test database.</summary>
     Public Sub subSettings_Reset()
         If mstrCommon Is Nothing Then
-            mstrCommon = IO.File.ReadAllText(gstrCommonFile, gencSJIS).Replace("Database=sk3003;", "Database=sk3003_test;")
+            mstrCommon = IO.File.ReadAllText(IO.Path.Combine(gstrTestAPL, "SK_COMMON.orig.xml"), gencSJIS).Replace("Database=sk3003;", "Database=sk3003_test;")
         End If
         IO.File.WriteAllText(gstrCommonFile, mstrCommon, gencSJIS)
     End Sub
@@ -36,6 +36,61 @@ Public Module TestHelper
         DB("INSERT INTO SYSTM VALUES (1, 4, 0)")
         DB("INSERT INTO TANTO VALUES (1, 1, '担当一'), (1, 7, '担当七')")
     End Sub
+
+    ''' <summary>
+    ''' Three stores in two divisions, five brands, one product each (brand n: product 10n, season n
+    ''' Mod 2 + 1, department n), sales in May 2026 and one in April, stock of brand 1 in store 1.
+    ''' </summary>
+    Public Sub subData_Seed()
+        DB("INSERT INTO TENPO VALUES (1, 1, '本店', 10), (1, 2, '支店', 10), (1, 3, '北店', 20)")
+        DB("INSERT INTO SNAME VALUES (1, 30, 10, '東事業部'), (1, 30, 20, '西事業部')")
+        DB("INSERT INTO MAKER VALUES (1, 1, 'ブランドA'), (1, 2, 'ブランドB'), (1, 3, 'ブランドC'), (1, 4, 'ブランドD'), (1, 5, 'ブランドE')")
+        DB("INSERT INTO BUMON VALUES (1, 1, '婦人'), (1, 2, '紳士'), (1, 3, '子供'), (1, 4, '雑貨'), (1, 5, '靴')")
+        DB("INSERT INTO SIIRE VALUES (1, 1, '仕入一')")
+        DB("INSERT INTO KISETU VALUES (1, 1, '春夏'), (1, 2, '秋冬')")
+        For n As Integer = 1 To 5
+            DB("INSERT INTO SYOHN VALUES (1, :CD, :NM, :MAKER, :N, :N, :N, 1, :N, 0, :HINBAN, :N, :N, :KISETU)", _
+               ":CD", 100 + n, ":NM", "商品" & n, ":MAKER", n, ":N", n, ":HINBAN", "H" & n, ":KISETU", n Mod 2 + 1)
+        Next
+        subSales(1, 20260510, 101, 1000, 600)
+        subSales(1, 20260511, 102, 3000, 2000)
+        subSales(1, 20260512, 103, 2000, 1500)
+        subSales(1, 20260513, 104, 500, 100)
+        subSales(1, 20260410, 104, 10000, 5000)
+        subSales(1, 20260331, 101, 99999, 1)
+        subSales(1, 20260521, 101, 99999, 1)
+        subSales(3, 20260515, 105, 4000, 3000)
+        DB("INSERT INTO ZAIKO VALUES (1, 1, 101, 700)")
+    End Sub
+
+    Public Sub subSales(ByVal intTenpo As Integer, ByVal intHiduke As Integer, ByVal lngSyohn As Long, ByVal decUri As Decimal, ByVal decGen As Decimal)
+        DB("INSERT INTO URTZM VALUES (1, :TENPO, :HIDUKE, :SYOHN, :N, :N, :N, :URKEI, :DKEI)", _
+           ":TENPO", intTenpo, ":HIDUKE", intHiduke, ":SYOHN", lngSyohn, ":N", lngSyohn - 100, ":URKEI", decUri, ":DKEI", decGen)
+    End Sub
+
+    ''' <summary>A step that sets the base date, rank limit and period, then presses a key.</summary>
+    Public Function fncBuild(ByVal keyData As Keys, ByVal str日付 As String, ByVal strRank As String, ByVal intPeriod As Integer) As Func(Of Boolean)
+        Return Function()
+                   gFrmプリント範囲.txt日付From.Text = str日付
+                   gFrmプリント範囲.txtレポートFrom.Text = strRank
+                   CType(fncControls(gFrmプリント範囲).First(Function(c) c.Name = "rbn2_" & intPeriod), RadioButton).Checked = True
+                   subKey(keyData)
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>The lines of a CSV file the program wrote (Shift_JIS).</summary>
+    Public Function fncCSV(ByVal strFile As String) As String()
+        Return IO.File.ReadAllLines(strFile, gencSJIS)
+    End Function
+
+    Public Function fncTempFile(ByVal strName As String) As String
+        Dim wstrDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "sk3003test")
+        IO.Directory.CreateDirectory(wstrDir)
+        Dim wstrFile As String = IO.Path.Combine(wstrDir, strName)
+        IO.File.Delete(wstrFile)
+        Return wstrFile
+    End Function
 
     ''' <summary>A fresh start of the program's shared state, as a new process would have it.</summary>
     Public Sub subGlobals_Reset()
@@ -92,26 +147,33 @@ Public Module TestHelper
                 AddHandler wFrm.Load, Sub(s, e) AfterLoad()
             End If
             Dim wdteEnd As Date = Now.AddSeconds(intSeconds)
-            Dim wTimer As New Timer With {.Interval = 50}
-            AddHandler wTimer.Tick, Sub(s, e)
-                                        subDialogs_Answer()
-                                        If mblnBusy Then Exit Sub
-                                        If Now > wdteEnd Then
-                                            wTimer.Stop()
-                                            Application.Exit()
-                                            Exit Sub
-                                        End If
-                                        If mintStep >= Steps.Count Then Exit Sub
-                                        mblnBusy = True
-                                        Try
-                                            If Steps(mintStep)() Then mintStep += 1
-                                        Finally
-                                            mblnBusy = False
-                                        End Try
-                                    End Sub
-            wTimer.Start()
+            ' Mono fires no timer while its own Tick runs, so the dialogs are answered by a second
+            ' timer while a step waits in a modal dialog.
+            Dim wTimerDlg As New Timer With {.Interval = 50}
+            Dim wTimerStep As New Timer With {.Interval = 50}
+            AddHandler wTimerDlg.Tick, Sub(s, e)
+                                           subDialogs_Answer()
+                                           If Now > wdteEnd Then
+                                               wTimerDlg.Stop()
+                                               wTimerStep.Stop()
+                                               Console.WriteLine("timed out at step " & mintStep & ", open: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & "/" & f.Text)))
+                                               Application.Exit()
+                                           End If
+                                       End Sub
+            AddHandler wTimerStep.Tick, Sub(s, e)
+                                            If mblnBusy Or mintStep >= Steps.Count Then Exit Sub
+                                            mblnBusy = True
+                                            Try
+                                                If Steps(mintStep)() Then mintStep += 1
+                                            Finally
+                                                mblnBusy = False
+                                            End Try
+                                        End Sub
+            wTimerDlg.Start()
+            wTimerStep.Start()
             Application.Run(wFrm)
-            wTimer.Stop()
+            wTimerDlg.Stop()
+            wTimerStep.Stop()
             Done = mintStep >= Steps.Count
         End Sub
 
