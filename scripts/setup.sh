@@ -29,7 +29,10 @@ done
 # CUPS with the PDF queue as the default printer: a printed page lands as a PDF in $HOME/PDF.
 pgrep -x cupsd >/dev/null || cupsd
 until lpstat -r >/dev/null 2>&1; do sleep 1; done
-lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd -E
+# A second queue, PDF2, to choose in the report settings.
+for q in PDF PDF2; do
+  lpstat -p $q >/dev/null 2>&1 || lpadmin -p $q -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd -E
+done
 lpadmin -d PDF
 
 dotnet build src/SK3003.vbproj -nologo -v q

@@ -133,6 +133,10 @@ Public Module TestHelper
         Public SaveAnswers As New Queue(Of String)
         ''' <summary>The names the file dialogs proposed.</summary>
         Public SaveProposed As New List(Of String)
+        ''' <summary>Answers for the operator prompt (Shift+F1), in order.</summary>
+        Public InputAnswers As New Queue(Of String)
+        ''' <summary>Called for any other form the program opens (pick lists, settings); it must close it.</summary>
+        Public OnForm As Action(Of Form)
         ''' <summary>Runs after the program's own Load, before the dialog opens.</summary>
         Public AfterLoad As Action
         Public Done As Boolean
@@ -193,6 +197,11 @@ Public Module TestHelper
                             wName.Text = wstrAnswer
                             fncControls(wForm).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
                         End If
+                    Case "Form"
+                        fncControls(wForm).OfType(Of TextBox).First().Text = InputAnswers.Dequeue()
+                        fncControls(wForm).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                    Case "Frm店舗選択", "Frm部門選択", "Frm仕入選択", "Frmメーカー選択", "Frm季節選択", "FrmSK3003_設定"
+                        OnForm(wForm)
                 End Select
             Next
         End Sub
