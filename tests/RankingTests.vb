@@ -110,4 +110,54 @@ Public Class RankingTests
         Assert.That(wstrLines(3), [Is].EqualTo(",店舗合計,1,4,ブランドD,500,4.76,400,12.12,80.00,10500,51.22,5400,65.06,51.43,0,0.00,"))
     End Sub
 
+    <Test>
+    Public Sub NoSalesAndNoBrands_Message15AndNoFileDialog()
+        DB("INSERT INTO TENPO VALUES (1, 1, '本店', 10)")
+        Dim wRun As New ProgramRun
+        fncRun(wRun, fncBuild(Keys.F8, "2026/05/20", "3", 3))
+        Assert.That(wRun.Messages, [Is].EqualTo(New String() {"該当するデータがありません。"}))
+        Assert.That(wRun.SaveProposed, [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub FileDialog_CancelShows21_AndAWrongExtensionShows22_NothingWritten()
+        subData_Seed()
+        Dim wstrFile As String = fncTempFile("rank.txt")
+        Dim wstrMsg As New List(Of String)
+        Dim wRun As New ProgramRun
+        wRun.SaveAnswers.Enqueue(Nothing)
+        wRun.SaveAnswers.Enqueue(wstrFile)
+        Dim fncMsg As Func(Of Boolean) = Function()
+                                             wstrMsg.Add(gFrmプリント範囲.CntFP.mcntFPstrMsg)
+                                             Return True
+                                         End Function
+        fncRun(wRun, fncBuild(Keys.F8, "2026/05/20", "3", 3), fncMsg, fncBuild(Keys.F8, "2026/05/20", "3", 3), fncMsg)
+        Assert.That(wstrMsg, [Is].EqualTo(New String() {"ファイル名の入力がありません。", "ファイル名に不備があります。（CSV）"}))
+        Assert.That(IO.File.Exists(wstrFile), [Is].False)
+    End Sub
+
+    <Test>
+    Public Sub ItemsWithFlag1_NarrowTheSalesToTheirRanges()
+        subData_Seed()
+        Dim wRun As New ProgramRun
+        fncRun(wRun)
+        ' 大分類 (product n: n) 2 to 4 and 品番 (product n: Hn) H1 to H3 leave brands B and C.
+        Dim wstrDef As String = IO.File.ReadAllText(gstrDefFile, gencSJIS)
+        wstrDef = wstrDef.Replace("大分類*:     ,0000,", "大分類*:     ,0001,").Replace("品番*: 　　　　,0000,", "品番*: 　　　　,0001,")
+        IO.File.WriteAllText(gstrDefFile, wstrDef, gencSJIS)
+        Dim wstrFile As String = fncTempFile("flag1.csv")
+        wRun = New ProgramRun
+        wRun.SaveAnswers.Enqueue(wstrFile)
+        fncRun(wRun, Function()
+                         gFrmプリント範囲.txt大分類From.Text = "2"
+                         gFrmプリント範囲.txt大分類To.Text = "4"
+                         gFrmプリント範囲.txt品番From.Text = "H1"
+                         gFrmプリント範囲.txt品番to.Text = "H3"
+                         Return True
+                     End Function, fncBuild(Keys.F8, "2026/05/20", "3", 3))
+        Dim wstrLines() As String = fncCSV(wstrFile)
+        Assert.That(wstrLines(3), Does.StartWith("1,本店,1,2,ブランドB,3000,60.00,"))
+        Assert.That(wstrLines(4), Does.StartWith("1,本店,2,3,ブランドC,2000,40.00,"))
+    End Sub
+
 End Class
