@@ -6,5 +6,9 @@ bash scripts/setup.sh
 dotnet build tests/Tests.vbproj -nologo -v q
 export MONO_IOMAP=all
 # The runner is copied beside the program and runs in-process, so that the program finds INI\ there.
+set +e
 xvfb-run -a mono tests/bin/Debug/net48/nunit3-console.exe tests/bin/Debug/net48/Tests.dll \
-  --inprocess --noresult --labels=Before
+  --inprocess --noresult --labels=Before | tee /tmp/sk3003-tests.log
+rc=${PIPESTATUS[0]}
+grep -m1 "Test Count:" /tmp/sk3003-tests.log | sed -E 's/.*Passed: ([0-9]+), Failed: ([0-9]+).*/\1 passed, \2 failed/'
+exit $rc

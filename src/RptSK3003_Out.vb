@@ -405,8 +405,8 @@ Public Class RptSK3003_Out
 
         Call subヘッダー項目設定処理()
 
-        ' With gintIni下代表示 = 0, the detail columns built from F_URI_G and Y_URI_G are hidden,
-        ' along with their shares, their rates and header labels lblH5 to lblH7.
+        ' With gintIni下代表示 = 0, the detail and footer columns built from F_URI_G and Y_URI_G are
+        ' hidden, along with their shares, their rates and header labels lblH5 to lblH7.
         If gintIni下代表示 = 0 Then
             lblH5.Visible = False
             lblH6.Visible = False
@@ -417,6 +417,12 @@ Public Class RptSK3003_Out
             txtY_URI_G.Visible = False
             txtY_URI_G_KOUSEI.Visible = False
             txtY_G_RITU.Visible = False
+            txtTENPO_F_URI_G.Visible = False
+            txtTENPO_F_URI_G_KOUSEI.Visible = False
+            txtTENPO_F_G_RITU.Visible = False
+            txtTENPO_Y_URI_G.Visible = False
+            txtTENPO_Y_URI_G_KOUSEI.Visible = False
+            txtTENPO_Y_G_RITU.Visible = False
         End If
 
         ' The store or group footer always prints. The report footer with the txtTOTAL_ boxes

@@ -209,7 +209,7 @@ Public Module mdlSK3003
     Public gstrAPL_PATH As String
     Public Const gstrPGMID As String = "SK3003"
     Public gstrName As String = "ﾌﾞﾗﾝﾄﾞ別売上ﾗﾝｷﾝｸﾞ"
-    Public gstrVER As String = "Ver 1.0.0"
+    Public gstrVER As String = "1.0.0"
 #End Region
 
 #Region "機能キーの色"

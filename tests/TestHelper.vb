@@ -135,7 +135,7 @@ Public Module TestHelper
         Public SaveProposed As New List(Of String)
         ''' <summary>Answers for the operator prompt (Shift+F1), in order.</summary>
         Public InputAnswers As New Queue(Of String)
-        ''' <summary>Called for any other form the program opens (pick lists, settings); it must close it.</summary>
+        ''' <summary>Called for any other form the program opens (pick lists, settings, print form); it must close it.</summary>
         Public OnForm As Action(Of Form)
         ''' <summary>Runs after the program's own Load, before the dialog opens.</summary>
         Public AfterLoad As Action
@@ -200,8 +200,8 @@ Public Module TestHelper
                     Case "Form"
                         fncControls(wForm).OfType(Of TextBox).First().Text = InputAnswers.Dequeue()
                         fncControls(wForm).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                    Case "Frm店舗選択", "Frm部門選択", "Frm仕入選択", "Frmメーカー選択", "Frm季節選択", "FrmSK3003_設定"
-                        OnForm(wForm)
+                    Case "Frm店舗選択", "Frm部門選択", "Frm仕入選択", "Frmメーカー選択", "Frm季節選択", "FrmSK3003_設定", "mFrmRptPrint"
+                        If OnForm IsNot Nothing Then OnForm(wForm)
                 End Select
             Next
         End Sub
