@@ -13,20 +13,10 @@ Public Class DialogTests
 
     ''' <summary>Runs the program with the steps, each run once, then F1.</summary>
     Private Function fncRun(ByVal wRun As ProgramRun, ByVal ParamArray objStep() As Action) As ProgramRun
-        wRun.Steps.Add(AddressOf fncDialogShown)
-        For Each wStep As Action In objStep
-            wRun.Steps.Add(Function()
-                               wStep()
-                               Return True
-                           End Function)
-        Next
-        wRun.Steps.Add(Function()
-                           subKey(Keys.F1)
-                           Return True
-                       End Function)
-        wRun.Run()
-        Assert.That(wRun.Done, [Is].True)
-        Return wRun
+        Return wRun.RunSteps(objStep.Select(Function(wStep) New Func(Of Boolean)(Function()
+                                                                                      wStep()
+                                                                                      Return True
+                                                                                  End Function)).ToArray())
     End Function
 
     <Test>

@@ -27,21 +27,16 @@ Public Class PickListTests
                           fncControls(wForm).OfType(Of Button).First(Function(b) b.Name = CStr(objPick(wintPick + 2))).PerformClick()
                           wintPick += 3
                       End Sub
-        wRun.Steps.Add(AddressOf fncDialogShown)
+        Dim wSteps As New List(Of Func(Of Boolean))
         For i As Integer = 0 To objPick.Length - 1 Step 3
             Dim wstrButton As String = CStr(objPick(i))
-            wRun.Steps.Add(Function()
-                               fncControls(gFrmプリント範囲).OfType(Of Button).First(Function(b) b.Name = wstrButton).PerformClick()
-                               Return True
-                           End Function)
-        Next
-        wRun.Steps.Add(fncBuild(Keys.F8, "2026/05/20", "3", 3))
-        wRun.Steps.Add(Function()
-                           subKey(Keys.F1)
+            wSteps.Add(Function()
+                           fncControls(gFrmプリント範囲).OfType(Of Button).First(Function(b) b.Name = wstrButton).PerformClick()
                            Return True
                        End Function)
-        wRun.Run()
-        Assert.That(wRun.Done, [Is].True)
+        Next
+        wSteps.Add(fncBuild(Keys.F8, "2026/05/20", "3", 3))
+        wRun.RunSteps(wSteps.ToArray())
         Return fncCSV(wstrFile)
     End Function
 
@@ -67,13 +62,7 @@ Public Class PickListTests
 
     <Test>
     Public Sub DepartmentWithFlag10_GetsAButtonAndItsTicksNarrow()
-        Dim wRun As New ProgramRun
-        wRun.Steps.Add(AddressOf fncDialogShown)
-        wRun.Steps.Add(Function()
-                           subKey(Keys.F1)
-                           Return True
-                       End Function)
-        wRun.Run()
+        Call New ProgramRun().RunSteps()
         Dim wstrDef As String = IO.File.ReadAllText(gstrDefFile, gencSJIS)
         IO.File.WriteAllText(gstrDefFile, wstrDef.Replace("部門*:         ,0000,", "部門*:         ,0010,"), gencSJIS)
 

@@ -9,26 +9,13 @@ Public Class RankingTests
         IO.File.Delete(gstrDefFile)
     End Sub
 
-    ''' <summary>Runs the program, builds with F8 once per step and ends with F1.</summary>
-    Private Function fncRun(ByVal wRun As ProgramRun, ByVal ParamArray objStep() As Func(Of Boolean)) As ProgramRun
-        wRun.Steps.Add(AddressOf fncDialogShown)
-        wRun.Steps.AddRange(objStep)
-        wRun.Steps.Add(Function()
-                           subKey(Keys.F1)
-                           Return True
-                       End Function)
-        wRun.Run()
-        Assert.That(wRun.Done, [Is].True)
-        Return wRun
-    End Function
-
     <Test>
     Public Sub F8_Monthly_Top3_WritesTheRankingWithSharesAndRates()
         subData_Seed()
         Dim wstrFile As String = fncTempFile("rank.csv")
         Dim wRun As New ProgramRun
         wRun.SaveAnswers.Enqueue(wstrFile)
-        fncRun(wRun, fncBuild(Keys.F8, "2026/05/20", "3", 3))
+        wRun.RunSteps(fncBuild(Keys.F8, "2026/05/20", "3", 3))
         Dim wstrLines() As String = fncCSV(wstrFile)
 
         Assert.That(wstrLines(0), [Is].EqualTo("ﾌﾞﾗﾝﾄﾞ別売上ﾗﾝｷﾝｸﾞ(月次)(SK3003)"))
@@ -76,7 +63,7 @@ Public Class RankingTests
                        gFrmプリント範囲.txt日付To.Text = "2026/08/21"
                        Return fncBuild(Keys.F8, "2026/08/03", "1", 6)()
                    End Function)
-        fncRun(wRun, wSteps.ToArray())
+        wRun.RunSteps(wSteps.ToArray())
 
         Dim wstrExpected() As String = {"1", "11", "111", "1111", "11111", "1000111"}
         ' The range's year to date runs up to its From date.
@@ -96,7 +83,7 @@ Public Class RankingTests
         Dim wstrFile As String = fncTempFile("worst.csv")
         Dim wRun As New ProgramRun
         wRun.SaveAnswers.Enqueue(wstrFile)
-        fncRun(wRun, Function()
+        wRun.RunSteps(Function()
                    gFrmプリント範囲.rbn1_2.Checked = True
                    gFrmプリント範囲.chk1_1.Checked = False
                    gFrmプリント範囲.chk1_2.Checked = False
@@ -114,7 +101,7 @@ Public Class RankingTests
     Public Sub NoSalesAndNoBrands_Message15AndNoFileDialog()
         DB("INSERT INTO TENPO VALUES (1, 1, '本店', 10)")
         Dim wRun As New ProgramRun
-        fncRun(wRun, fncBuild(Keys.F8, "2026/05/20", "3", 3))
+        wRun.RunSteps(fncBuild(Keys.F8, "2026/05/20", "3", 3))
         Assert.That(wRun.Messages, [Is].EqualTo(New String() {"該当するデータがありません。"}))
         Assert.That(wRun.SaveProposed, [Is].Empty)
     End Sub
@@ -127,11 +114,8 @@ Public Class RankingTests
         Dim wRun As New ProgramRun
         wRun.SaveAnswers.Enqueue(Nothing)
         wRun.SaveAnswers.Enqueue(wstrFile)
-        Dim fncMsg As Func(Of Boolean) = Function()
-                                             wstrMsg.Add(gFrmプリント範囲.CntFP.mcntFPstrMsg)
-                                             Return True
-                                         End Function
-        fncRun(wRun, fncBuild(Keys.F8, "2026/05/20", "3", 3), fncMsg, fncBuild(Keys.F8, "2026/05/20", "3", 3), fncMsg)
+        Dim fncMsg As Func(Of Boolean) = fncFooterMsg(wstrMsg)
+        wRun.RunSteps(fncBuild(Keys.F8, "2026/05/20", "3", 3), fncMsg, fncBuild(Keys.F8, "2026/05/20", "3", 3), fncMsg)
         Assert.That(wstrMsg, [Is].EqualTo(New String() {"ファイル名の入力がありません。", "ファイル名に不備があります。（CSV）"}))
         Assert.That(IO.File.Exists(wstrFile), [Is].False)
     End Sub
@@ -140,7 +124,7 @@ Public Class RankingTests
     Public Sub ItemsWithFlag1_NarrowTheSalesToTheirRanges()
         subData_Seed()
         Dim wRun As New ProgramRun
-        fncRun(wRun)
+        wRun.RunSteps()
         ' 大分類 (product n: n) 2 to 4 and 品番 (product n: Hn) H1 to H3 leave brands B and C.
         Dim wstrDef As String = IO.File.ReadAllText(gstrDefFile, gencSJIS)
         wstrDef = wstrDef.Replace("大分類*:     ,0000,", "大分類*:     ,0001,").Replace("品番*: 　　　　,0000,", "品番*: 　　　　,0001,")
@@ -148,7 +132,7 @@ Public Class RankingTests
         Dim wstrFile As String = fncTempFile("flag1.csv")
         wRun = New ProgramRun
         wRun.SaveAnswers.Enqueue(wstrFile)
-        fncRun(wRun, Function()
+        wRun.RunSteps(Function()
                          gFrmプリント範囲.txt大分類From.Text = "2"
                          gFrmプリント範囲.txt大分類To.Text = "4"
                          gFrmプリント範囲.txt品番From.Text = "H1"

@@ -18,14 +18,7 @@ Public Class ReportTests
                           If Not wForms.Contains(wPrint) Then wForms.Add(wPrint)
                           If wPrint.Visible AndAlso gintPrintType = 1 AndAlso wPrint.mRptReport IsNot Nothing Then wPrint.Close()
                       End Sub
-        wRun.Steps.Add(AddressOf fncDialogShown)
-        wRun.Steps.AddRange(objStep)
-        wRun.Steps.Add(Function()
-                           subKey(Keys.F1)
-                           Return True
-                       End Function)
-        wRun.Run()
-        Assert.That(wRun.Done, [Is].True)
+        wRun.RunSteps(objStep)
         Return wForms
     End Function
 
@@ -95,10 +88,7 @@ Public Class ReportTests
         Dim wRun As New ProgramRun
         wRun.SaveAnswers.Enqueue(Nothing)
         wRun.SaveAnswers.Enqueue(wstrBad)
-        Dim wMsg As Func(Of Boolean) = Function()
-                                           wstrMsgs.Add(gFrmプリント範囲.CntFP.mcntFPstrMsg)
-                                           Return True
-                                       End Function
+        Dim wMsg As Func(Of Boolean) = fncFooterMsg(wstrMsgs)
         Dim wForms As List(Of mFrmRptPrint) = fncRun(wRun, fncBuild(Keys.F7, "2026/05/20", "3", 3), wMsg, fncBuild(Keys.F7, "2026/05/20", "3", 3), wMsg)
 
         Assert.That(wstrMsgs, [Is].EqualTo(New String() {"ファイル名の入力がありません。", "ファイル名に不備があります。（PDF）"}))

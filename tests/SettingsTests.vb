@@ -26,33 +26,21 @@ Public Class SettingsTests
                           wForm.lstPrinter.SelectedItem = "PDF2"
                           wForm.btnOK.PerformClick()
                       End Sub
-        wRun.Steps.Add(AddressOf fncDialogShown)
-        wRun.Steps.Add(Function()
-                           subKey(Keys.F5 Or Keys.Shift)
-                           Return True
-                       End Function)
-        wRun.Steps.Add(fncBuild(Keys.F6, "2026/05/20", "3", 3))
-        wRun.Steps.Add(Function()
-                           subKey(Keys.F1)
-                           Return True
-                       End Function)
-        wRun.Run()
+        wRun.RunSteps(Function()
+                          subKey(Keys.F5 Or Keys.Shift)
+                          Return True
+                      End Function, fncBuild(Keys.F6, "2026/05/20", "3", 3))
 
-        Assert.That(wRun.Done, [Is].True)
         Assert.That(wRun.Messages, [Is].Empty)
         Assert.That(ReportTests.fncNewJobs("PDF2", wstrBefore), [Is].Not.Empty)
         Assert.That(IO.File.ReadAllText(gstrDefFile, gencSJIS), Does.Contain("<Xmlプリンター>PDF2</Xmlプリンター>"))
 
         ' The next start shows the printer in the header.
         Dim strPrinter As String = Nothing
-        Dim wRun2 As New ProgramRun
-        wRun2.Steps.Add(AddressOf fncDialogShown)
-        wRun2.Steps.Add(Function()
-                            strPrinter = gFrmプリント範囲.CntHP.mcntHP_NAME(11)
-                            subKey(Keys.F1)
-                            Return True
-                        End Function)
-        wRun2.Run()
+        Call New ProgramRun().RunSteps(Function()
+                                      strPrinter = gFrmプリント範囲.CntHP.mcntHP_NAME(11)
+                                      Return True
+                                  End Function)
         Assert.That(strPrinter, [Is].EqualTo("PDF2"))
     End Sub
 

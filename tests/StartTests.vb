@@ -13,17 +13,12 @@ Public Class StartTests
     Public Sub Start_OpensTheRangeDialogWithTitleAndHeader()
         Dim wstrCaption As String = Nothing
         Dim wstrHeader() As String = Nothing
-        Dim wRun As New ProgramRun
-        wRun.Steps.Add(AddressOf fncDialogShown)
-        wRun.Steps.Add(Function()
-                           wstrCaption = gFrmプリント範囲.Text
-                           wstrHeader = CType(gFrmプリント範囲.CntHP.mcntHP_NAME.Clone(), String())
-                           subKey(Keys.F1)
-                           Return True
-                       End Function)
-        wRun.Run()
+        Dim wRun As ProgramRun = New ProgramRun().RunSteps(Function()
+                                                                wstrCaption = gFrmプリント範囲.Text
+                                                                wstrHeader = CType(gFrmプリント範囲.CntHP.mcntHP_NAME.Clone(), String())
+                                                                Return True
+                                                            End Function)
 
-        Assert.That(wRun.Done, [Is].True)
         Assert.That(wstrCaption, [Is].EqualTo("SK3003ﾌﾞﾗﾝﾄﾞ別売上ﾗﾝｷﾝｸﾞ"))
         Assert.That(wstrHeader(0), Does.StartWith("ﾌﾞ ﾗ ﾝ ﾄﾞ"))
         Assert.That(wstrHeader(4), [Is].EqualTo("1"))
@@ -35,25 +30,15 @@ Public Class StartTests
     <Test>
     Public Sub MissingDefinitionFile_IsWrittenWithDefaults_AndAnEditedOneIsRead()
         Dim wstrCaption As String = Nothing
-        Dim wRun As New ProgramRun
-        wRun.Steps.Add(AddressOf fncDialogShown)
-        wRun.Steps.Add(Function()
-                           subKey(Keys.F1)
-                           Return True
-                       End Function)
-        wRun.Run()
+        Call New ProgramRun().RunSteps()
         Assert.That(IO.File.Exists(gstrDefFile), [Is].True)
 
         Dim wstrDef As String = IO.File.ReadAllText(gstrDefFile, gencSJIS)
         IO.File.WriteAllText(gstrDefFile, wstrDef.Replace("ﾌﾞ ﾗ ﾝ ﾄﾞ 別 売 上 ﾗ ﾝ ｷ ﾝ ｸﾞ", "ﾌﾞﾗﾝﾄﾞ順位表"), gencSJIS)
-        wRun = New ProgramRun
-        wRun.Steps.Add(AddressOf fncDialogShown)
-        wRun.Steps.Add(Function()
-                           wstrCaption = gFrmプリント範囲.Text
-                           subKey(Keys.F1)
-                           Return True
-                       End Function)
-        wRun.Run()
+        Call New ProgramRun().RunSteps(Function()
+                                      wstrCaption = gFrmプリント範囲.Text
+                                      Return True
+                                  End Function)
         Assert.That(wstrCaption, [Is].EqualTo("SK3003ﾌﾞﾗﾝﾄﾞ順位表"))
     End Sub
 

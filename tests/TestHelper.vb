@@ -181,6 +181,19 @@ Public Module TestHelper
             Done = mintStep >= Steps.Count
         End Sub
 
+        ''' <summary>Runs the program: waits for the dialog, plays the steps and ends with F1.</summary>
+        Public Function RunSteps(ByVal ParamArray objStep() As Func(Of Boolean)) As ProgramRun
+            Steps.Add(AddressOf fncDialogShown)
+            Steps.AddRange(objStep)
+            Steps.Add(Function()
+                          subKey(Keys.F1)
+                          Return True
+                      End Function)
+            Run()
+            Assert.That(Done, [Is].True)
+            Return Me
+        End Function
+
         Private Sub subDialogs_Answer()
             For Each wForm As Form In Application.OpenForms.Cast(Of Form).ToList()
                 Select Case wForm.GetType().Name
@@ -221,6 +234,14 @@ Public Module TestHelper
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
             .Invoke(gFrmプリント範囲, New Object() {New KeyEventArgs(keyData)})
     End Sub
+
+    ''' <summary>A step that records the footer message.</summary>
+    Public Function fncFooterMsg(ByVal lstMsg As List(Of String)) As Func(Of Boolean)
+        Return Function()
+                   lstMsg.Add(gFrmプリント範囲.CntFP.mcntFPstrMsg)
+                   Return True
+               End Function
+    End Function
 
     ''' <summary>A step that waits until the range dialog is shown.</summary>
     Public Function fncDialogShown() As Boolean
