@@ -106,7 +106,7 @@ Namespace clsCommDB
         ''' <summary>Reads messages intNo1 and intNo2 into mstrMsg_1 and mstrMsg_2; False when one is missing.</summary>
         Public Function FncGET_MSG(ByVal intNo1 As Integer, ByVal intNo2 As Integer) As Boolean
             Dim wobjMsg1 As Object = fncMSG_Get(intNo1)
-            Dim wobjMsg2 As Object = fncMSG_Get(intNo2)
+            Dim wobjMsg2 As Object = If(intNo2 = intNo1, wobjMsg1, fncMSG_Get(intNo2))
             If wobjMsg1 Is Nothing Or wobjMsg2 Is Nothing Then
                 Return False
             End If
