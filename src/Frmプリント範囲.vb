@@ -760,12 +760,8 @@ Public Class Frmプリント範囲
         End If
 
         Try
-            Dim wcmd As New System.Data.OracleClient.OracleCommand("SELECT CD FROM TANTO WHERE KAISYA = :KAISYA AND CD = :CD", mcnnMate)
-            wcmd.Parameters.AddWithValue(":KAISYA", gintIni会社)
-            wcmd.Parameters.AddWithValue(":CD", wlngCode)
-            Dim wrdr As System.Data.OracleClient.OracleDataReader = wcmd.ExecuteReader()
-            wblnFound = wrdr.Read()
-            wrdr.Close()
+            wblnFound = gobjTanto.fncSQL_Get("SELECT CD FROM TANTO WHERE KAISYA = :KAISYA AND CD = :CD", _
+                                             ":KAISYA", gintIni会社, ":CD", wlngCode).Rows.Count > 0
         Catch ex As Exception
             wblnFound = False
         End Try

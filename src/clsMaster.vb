@@ -7,7 +7,7 @@ Public Class clsMaster
     Public mobjcommDB As clsCommDB.mclsCommDB
 
     ''' <summary>Runs strSQL with the given :name, value pairs and returns its rows.</summary>
-    Protected Function fncSQL_Get(ByVal strSQL As String, ByVal ParamArray objPara() As Object) As DataTable
+    Friend Function fncSQL_Get(ByVal strSQL As String, ByVal ParamArray objPara() As Object) As DataTable
         Dim wcmd As New System.Data.OracleClient.OracleCommand(strSQL, mcnnMate)
         For i As Integer = 0 To objPara.Length - 1 Step 2
             wcmd.Parameters.AddWithValue(CStr(objPara(i)), objPara(i + 1))
