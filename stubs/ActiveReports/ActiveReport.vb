@@ -153,7 +153,6 @@ Namespace DataDynamics.ActiveReports
                     wControl.Width = AttrSingle(wElm, "Width", 0)
                     wControl.Height = AttrSingle(wElm, "Height", 0)
                     wControl.Visible = AttrBool(wElm, "Visible", True)
-                    wControl.Parent = wSection
                     Dim wText As TextControl = TryCast(wControl, TextControl)
                     If wText IsNot Nothing Then
                         wText.DataField = AttrString(wElm, "DataField", "")

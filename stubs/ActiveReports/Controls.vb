@@ -32,10 +32,6 @@ Namespace DataDynamics.ActiveReports
         Public Property Width As Single
         Public Property Height As Single
         Public Property Visible As Boolean = True
-        Public Property Tag As Object
-
-        ''' <summary>The section that holds the control (set when the layout is read).</summary>
-        Public Property Parent As Section
     End Class
 
     ''' <summary>A control that prints one line of text.</summary>

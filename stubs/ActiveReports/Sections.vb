@@ -59,19 +59,9 @@ Namespace DataDynamics.ActiveReports
     Public Class Detail
         Inherits Section
 
-        Private ReadOnly mlstBookmarks As New List(Of String)
-
-        ''' <summary>Keeps a bookmark text for the row being formatted.</summary>
+        ''' <summary>The viewer of this stand-in has no bookmark pane, so a bookmark is not kept.</summary>
         Public Sub AddBookmark(ByVal strText As String)
-            mlstBookmarks.Add(strText)
         End Sub
-
-        ''' <summary>Every bookmark text added so far.</summary>
-        Public ReadOnly Property Bookmarks() As List(Of String)
-            Get
-                Return mlstBookmarks
-            End Get
-        End Property
     End Class
 
     ''' <summary>

@@ -80,13 +80,6 @@ Namespace DataDynamics.ActiveReports
             End Get
         End Property
 
-        ''' <summary>The page shown, from 0.</summary>
-        Public ReadOnly Property PageIndex() As Integer
-            Get
-                Return mintPageIndex
-            End Get
-        End Property
-
         ''' <summary>1 shows the page at 96 dots per inch.</summary>
         Public Property Zoom() As Single
             Get
