@@ -5,7 +5,7 @@ set -e
 cd "$(dirname "$0")/.."
 
 need=""
-for p in mono-complete xvfb xauth postgresql cups printer-driver-cups-pdf fonts-ipafont-gothic poppler-utils; do
+for p in mono-complete xvfb xauth openbox postgresql cups printer-driver-cups-pdf fonts-ipafont-gothic poppler-utils; do
   dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
 done
 if [ -n "$need" ]; then

@@ -19,7 +19,9 @@ Partial Class Frm集計明細
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
         Me.lbl処理中 = New System.Windows.Forms.Label
+        Me.tmr集計 = New System.Windows.Forms.Timer(Me.components)
         Me.SuspendLayout()
         '
         'lbl処理中
@@ -31,6 +33,10 @@ Partial Class Frm集計明細
         Me.lbl処理中.Size = New System.Drawing.Size(65, 12)
         Me.lbl処理中.TabIndex = 0
         Me.lbl処理中.Text = "集計中です。"
+        '
+        'tmr集計
+        '
+        Me.tmr集計.Interval = 1
         '
         'Frm集計明細
         '
@@ -53,4 +59,5 @@ Partial Class Frm集計明細
 
     End Sub
     Friend WithEvents lbl処理中 As System.Windows.Forms.Label
+    Friend WithEvents tmr集計 As System.Windows.Forms.Timer
 End Class

@@ -1,8 +1,9 @@
 ''' <summary>
 ''' The aggregation form. The caller resets the parameters with subPara_new, sets the slots and
-''' calls ShowDialog; the Load event then totals sales (URTZM) and current stock (ZAIKO) per store
-''' and brand (SYOHN.MAKER) into a new gudtOutTable_1 and closes the form. Load is used rather than
-''' Shown because under Mono a reused dialog raises Shown only on its first ShowDialog.
+''' calls ShowDialog; once the form is visible, the first tick of tmr集計 totals sales (URTZM) and
+''' current stock (ZAIKO) per store and brand (SYOHN.MAKER) into a new gudtOutTable_1 and closes the
+''' form. Under Mono a reused dialog raises Load and Shown only on its first ShowDialog, and a Close
+''' from Load does not end the dialog under a window manager; the tick runs inside the dialog's loop.
 ''' </summary>
 Public Class Frm集計明細
 
@@ -136,11 +137,21 @@ Public Class Frm集計明細
     End Sub
 
     ''' <summary>
-    ''' Runs on every ShowDialog. A failure leaves an empty result, so the caller never adds the
+    ''' Starts the aggregation on every ShowDialog.
+    ''' </summary>
+    Private Sub Frm集計明細_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+
+        If Me.Visible Then tmr集計.Start()
+
+    End Sub
+
+    ''' <summary>
+    ''' Runs once per ShowDialog. A failure leaves an empty result, so the caller never adds the
     ''' rows of an earlier run again, and the form always closes.
     ''' </summary>
-    Private Sub Frm集計明細_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub tmr集計_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmr集計.Tick
 
+        tmr集計.Stop()
         Try
             sub集計処理()
         Catch ex As Exception

@@ -144,7 +144,7 @@ Public Module TestHelper
         Private mintStep As Integer
         Private mblnBusy As Boolean
 
-        Public Sub Run(Optional ByVal intSeconds As Integer = 120)
+        Public Sub Run(Optional ByVal intSeconds As Integer = 30)
             subGlobals_Reset()
             Dim wFrm As New mFrmSK3003
             If AfterLoad IsNot Nothing Then
@@ -194,11 +194,14 @@ Public Module TestHelper
             Return Me
         End Function
 
+        ''' <summary>Under a window manager a box may stay open after Close: it is closed again, but recorded once.</summary>
+        Private mAnswered As New HashSet(Of Form)
+
         Private Sub subDialogs_Answer()
             For Each wForm As Form In Application.OpenForms.Cast(Of Form).ToList()
                 Select Case wForm.GetType().Name
                     Case "MessageBoxForm"
-                        Messages.Add(CStr(wForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(wForm)))
+                        If mAnswered.Add(wForm) Then Messages.Add(CStr(wForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(wForm)))
                         wForm.Close()
                     Case "DialogForm"
                         Dim wName As ComboBox = fncControls(wForm).OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList)
