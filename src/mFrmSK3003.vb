@@ -3266,7 +3266,7 @@ Public Class mFrmSK3003
 
         wdv2 = gdtbMain.DefaultView
         wdtbSort2 = gdtbMain.Clone
-        wdv1.Sort = wstrSort2
+        wdv2.Sort = wstrSort
 
         For Each wdrv2 In wdv2
             wdtbSort2.ImportRow(wdrv2.Row)

@@ -28,7 +28,7 @@ Public Class ReportTests
         Dim wstrPages() As String = fncRun(New ProgramRun, fncBuild(Keys.F5, "2026/05/20", "3", 3)).Single().mRptReport.Document.GetText().Split(vbFormFeed(0))
 
         Assert.That(wstrPages.Length, [Is].EqualTo(6))
-        Assert.That(wstrPages.Select(Function(p) p.Split(vbLf(0))(4)), [Is].EqualTo(New String() {"店舗： 1 本店", "店舗： 2 支店", "店舗： 3 北店", "事業部： 10 東事業部", "事業部： 20 西事業部", "店舗： 店舗合計"}))
+        Assert.That(wstrPages.Select(Function(p) p.Split(vbLf(0))(4)), [Is].EqualTo(New String() {"店舗： 1 本店", "店舗： 2 支店", "事業部： 10 東事業部", "店舗： 3 北店", "事業部： 20 西事業部", "店舗： 店舗合計"}))
         For i As Integer = 0 To 5
             Assert.That(wstrPages(i), Does.StartWith("印字日時 : ").And.Contains("ﾌﾞ ﾗ ﾝ ﾄﾞ 別 売 上 ﾗ ﾝ ｷ ﾝ ｸﾞ（月次）" & vbLf & "PGM-ID: SK3003 ").And.Contains("SEQ: 1" & vbLf & (i + 1) & " / 6 頁"))
             Assert.That(wstrPages(i), Does.Contain("基準日付:      2026/05/20 期間指定      月　次"))
@@ -39,7 +39,7 @@ Public Class ReportTests
         Assert.That(wstrPages(0), Does.Contain("3 1 ブランドA 月計 1,000 15.38% 600 14.29% 60.00% 400 17.39% 40.00%" & vbLf & "累計 1,000 6.06% 600 6.52% 60.00% 400 5.48% 40.00% 700 100.00%"))
         ' Each footer's share is of its own group's total.
         Assert.That(wstrPages(0), Does.EndWith("[店舗計] 1 本店 6,000 92.31% 4,100 97.62% 68.33% 1,900 82.61% 31.67%" & vbLf & "6,000 36.36% 4,100 44.57% 68.33% 1,900 26.03% 31.67% 700 100.00%"))
-        Assert.That(wstrPages(2), Does.Contain("[店舗計] 3 北店 4,000 100.00% 3,000 100.00% 75.00% 1,000 100.00% 25.00%"))
+        Assert.That(wstrPages(3), Does.Contain("[店舗計] 3 北店 4,000 100.00% 3,000 100.00% 75.00% 1,000 100.00% 25.00%"))
         Assert.That(wstrPages(4), Does.Contain("[事業部計] 20 西事業部 4,000 100.00% 3,000 100.00% 75.00%"))
         Assert.That(wstrPages(5), Does.Contain("[店舗計] 店舗合計 9,000 85.71% 6,500 90.28% 72.22% 2,500 75.76% 27.78%"))
     End Sub
