@@ -1179,7 +1179,7 @@ Public Class mFrmSK3003
 
         '処理中メッセージ'
         With gobjCommDB
-            If .FncGET_MSG(C_委託T, C_委託T) Then
+            If .FncGET_MSG(26, 26) Then
                 gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
             End If
 
@@ -1213,7 +1213,7 @@ Public Class mFrmSK3003
                 If fncCSV_Write_Head() Then
                     If fncCSV_Write_Item() Then
                         With gobjCommDB
-                            If .FncGET_MSG(C_レポートF, C_レポートF) Then
+                            If .FncGET_MSG(27, 27) Then
                                 gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                             End If
                         End With
@@ -1228,7 +1228,7 @@ Public Class mFrmSK3003
             Case 1
                 'ファイル名の入力がありません。'
                 With gobjCommDB
-                    If .FncGET_MSG(C_担当者F, C_担当者F) Then
+                    If .FncGET_MSG(21, 21) Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -1236,7 +1236,7 @@ Public Class mFrmSK3003
             Case 2
                 'ファイル名に不備があります。'
                 With gobjCommDB
-                    If .FncGET_MSG(C_担当者T, C_担当者T) Then
+                    If .FncGET_MSG(22, 22) Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -2104,7 +2104,7 @@ Public Class mFrmSK3003
 
                     If CDec(mdecRec_Cnt) > 0 Then
                         With gobjCommDB
-                            If .FncGET_MSG(C_レポートT, C_レポートT) Then
+                            If .FncGET_MSG(28, 28) Then
                                 gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                             End If
                         End With
@@ -2952,7 +2952,7 @@ Public Class mFrmSK3003
             Case 0  '開く'
                 '出力するファイル名'
                 With gobjCommDB
-                    If .FncGET_MSG(C_レジF, C_レジF) Then
+                    If .FncGET_MSG(29, 29) Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -2960,7 +2960,7 @@ Public Class mFrmSK3003
             Case 1
                 'ファイル名の入力がありません。'
                 With gobjCommDB
-                    If .FncGET_MSG(C_担当者F, C_担当者F) Then
+                    If .FncGET_MSG(21, 21) Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -2968,7 +2968,7 @@ Public Class mFrmSK3003
             Case 2
                 'ファイル名に不備があります。'
                 With gobjCommDB
-                    If .FncGET_MSG(C_クラスF, C_クラスF) Then
+                    If .FncGET_MSG(23, 23) Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -3005,7 +3005,7 @@ Public Class mFrmSK3003
 
             '作成スタート'
             With gobjCommDB
-                If .FncGET_MSG(C_季節F, C_季節F) Then
+                If .FncGET_MSG(37, 37) Then
                     gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                 End If
             End With
