@@ -2328,7 +2328,7 @@ Public Class mFrmSK3003
             '明細取得'
             .gPara基本(8).intGroup = 1
             .gPara取得(51).blnGetFlag = True
-            .gPara取得(C_品番F).blnGetFlag = True
+            .gPara取得(31).blnGetFlag = True
             .gPara明細(2).blnGetFlag = True
             .gPara明細(3).blnGetFlag = True
             .gPara明細(4).blnGetFlag = True
@@ -2531,7 +2531,7 @@ Public Class mFrmSK3003
                 If gFrmプリント範囲.txt品番From.Text = "" And gFrmプリント範囲.txt品番to.Text >= "zzzzzzzzzzzzzzz" Then
 
                 Else
-                    .gPara基本(C_委託T).blnWhereFlag = True
+                    .gPara基本(26).blnWhereFlag = True
 
                     .gstrHINBANFrom = gFrmプリント範囲.txt品番From.Text
                     .gstrHINBANTo = gFrmプリント範囲.txt品番to.Text
@@ -2546,10 +2546,10 @@ Public Class mFrmSK3003
                 If CLng(gFrmプリント範囲.txtカラーFrom.Text) = 0 And CLng(gFrmプリント範囲.txtカラーTo.Text) >= 999 Then
 
                 Else
-                    .gPara基本(C_レポートF).blnWhereFlag = True
+                    .gPara基本(27).blnWhereFlag = True
 
-                    .gPara基本(C_レポートF).lngFrom = gFrmプリント範囲.txtカラーFrom.Text
-                    .gPara基本(C_レポートF).lngTo = gFrmプリント範囲.txtカラーTo.Text
+                    .gPara基本(27).lngFrom = gFrmプリント範囲.txtカラーFrom.Text
+                    .gPara基本(27).lngTo = gFrmプリント範囲.txtカラーTo.Text
 
                 End If
             End If
@@ -2560,10 +2560,10 @@ Public Class mFrmSK3003
                 If CLng(gFrmプリント範囲.txtサイズFrom.Text) = 0 And CLng(gFrmプリント範囲.txtサイズTo.Text) >= 999 Then
 
                 Else
-                    .gPara基本(C_レポートT).blnWhereFlag = True
+                    .gPara基本(28).blnWhereFlag = True
 
-                    .gPara基本(C_レポートT).lngFrom = gFrmプリント範囲.txtサイズFrom.Text
-                    .gPara基本(C_レポートT).lngTo = gFrmプリント範囲.txtサイズTo.Text
+                    .gPara基本(28).lngFrom = gFrmプリント範囲.txtサイズFrom.Text
+                    .gPara基本(28).lngTo = gFrmプリント範囲.txtサイズTo.Text
 
                 End If
             End If
@@ -2577,9 +2577,9 @@ Public Class mFrmSK3003
                 If CLng(gFrmプリント範囲.txt季節From.Text) = 0 And CLng(gFrmプリント範囲.txt季節To.Text) >= 999 Then
 
                 Else
-                    .gPara基本(C_レジF).blnWhereFlag = True
-                    .gPara基本(C_レジF).lngFrom = gFrmプリント範囲.txt季節From.Text
-                    .gPara基本(C_レジF).lngTo = gFrmプリント範囲.txt季節To.Text
+                    .gPara基本(29).blnWhereFlag = True
+                    .gPara基本(29).lngFrom = gFrmプリント範囲.txt季節From.Text
+                    .gPara基本(29).lngTo = gFrmプリント範囲.txt季節To.Text
 
                 End If
             End If
@@ -2752,7 +2752,7 @@ Public Class mFrmSK3003
 
             intOUT = -1
 
-            .gPara基本(C_レジF).blnWhereFlag = True
+            .gPara基本(29).blnWhereFlag = True
             ReDim .mudtKISETU_SET(-1)
             .mintKISETU_Free_MAX = 0
             .mblnKisetuFree = True
