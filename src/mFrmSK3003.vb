@@ -311,15 +311,14 @@ Public Class mFrmSK3003
 
         gobjSystm.subシステム_Clear_All()
 
-        ' C_基本 (0) is also used as a plain index 0 throughout, not only as the base unit.
-        gobjSystm.mudtSYSTM(C_基本).mintKAISYA = gintIni会社
+        gobjSystm.mudtSYSTM(0).mintKAISYA = gintIni会社
 
         gobjSystm.fncシステム_get()
 
         ' The fiscal year start and closing day go to gobj日付管理 when the ranges are computed.
-        gint期首 = gobjSystm.mudtSYSTM(C_基本).mintHAJIME
+        gint期首 = gobjSystm.mudtSYSTM(0).mintHAJIME
 
-        gint締日 = gobjSystm.mudtSYSTM(C_基本).mintSIME
+        gint締日 = gobjSystm.mudtSYSTM(0).mintSIME
 
         '初期設定'
         subMainDataTable_Set()
@@ -442,7 +441,7 @@ Public Class mFrmSK3003
 
         ' Copies the enable state of keys 1 to 24 from the footer panel. The keys this report uses
         ' are then forced on below.
-        For i As Integer = C_店舗F To C_クラスT
+        For i As Integer = 1 To 24
             gFrmプリント範囲.Fkey(i) = gFrmプリント範囲.CntFP.mcntFPintF_FUNC(i)
         Next
 
@@ -627,10 +626,10 @@ Public Class mFrmSK3003
 
         Dim wstrData() As String
 
-        gudt項目Data(C_基本).mintHome = 14
+        gudt項目Data(0).mintHome = 14
 
         wstrData = Split(mXml画面定義.Xmlタイトル, ",")
-        sub各項目定義変換処理(wstrData, C_基本)
+        sub各項目定義変換処理(wstrData, 0)
 
         wstrData = Split(mXml画面定義.Xml店舗, ",")
         sub各項目定義変換処理(wstrData, C_店舗)
@@ -748,45 +747,44 @@ Public Class mFrmSK3003
 
 
     ''' <summary>
-    ''' Reads report heading texts. Positions 1 to 20 come from C_ヘッダー1..4 plus offsets of 0, 4, 8,
-    ''' 12 and 16. Positions 21 to 30 reuse C_担当者F..C_レジT only as the numbers 21 to 30. A record
-    ''' therefore needs at least 31 comma-separated positions.
+    ''' Reads report heading texts from positions 1 to 30, so a record needs at least 31
+    ''' comma-separated positions.
     ''' </summary>
     Private Sub sub帳票ヘッダー項目定義変換処理(ByVal strData() As String, ByVal intI As Integer)
 
         Dim i As Integer
 
         i = intI
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm1 = strData(C_ヘッダー1)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm2 = strData(C_ヘッダー2)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm3 = strData(C_ヘッダー3)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm4 = strData(C_ヘッダー4)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm5 = strData(C_ヘッダー1 + 4)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm6 = strData(C_ヘッダー2 + 4)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm7 = strData(C_ヘッダー3 + 4)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm8 = strData(C_ヘッダー4 + 4)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm9 = strData(C_ヘッダー1 + 8)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm10 = strData(C_ヘッダー2 + 8)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm11 = strData(C_ヘッダー3 + 8)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm12 = strData(C_ヘッダー4 + 8)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm13 = strData(C_ヘッダー1 + 12)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm14 = strData(C_ヘッダー2 + 12)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm15 = strData(C_ヘッダー3 + 12)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm16 = strData(C_ヘッダー4 + 12)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm17 = strData(C_ヘッダー1 + 16)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm18 = strData(C_ヘッダー2 + 16)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm19 = strData(C_ヘッダー3 + 16)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm20 = strData(C_ヘッダー4 + 16)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm21 = strData(C_担当者F)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm22 = strData(C_担当者T)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm23 = strData(C_クラスF)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm24 = strData(C_クラスT)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm25 = strData(C_委託F)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm26 = strData(C_委託T)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm27 = strData(C_レポートF)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm28 = strData(C_レポートT)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm29 = strData(C_レジF)
-        gudt帳票ヘッダー項目Data(i).mstrHeaderNm30 = strData(C_レジT)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm1 = strData(1)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm2 = strData(2)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm3 = strData(3)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm4 = strData(4)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm5 = strData(5)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm6 = strData(6)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm7 = strData(7)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm8 = strData(8)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm9 = strData(9)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm10 = strData(10)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm11 = strData(11)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm12 = strData(12)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm13 = strData(13)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm14 = strData(14)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm15 = strData(15)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm16 = strData(16)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm17 = strData(17)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm18 = strData(18)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm19 = strData(19)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm20 = strData(20)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm21 = strData(21)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm22 = strData(22)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm23 = strData(23)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm24 = strData(24)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm25 = strData(25)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm26 = strData(26)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm27 = strData(27)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm28 = strData(28)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm29 = strData(29)
+        gudt帳票ヘッダー項目Data(i).mstrHeaderNm30 = strData(30)
 
     End Sub
 
@@ -825,18 +823,18 @@ Public Class mFrmSK3003
 
         gudtチェックボックス項目Data(i).mblnchkNm4Flag = CBool(strData(1 + 18))
         gudtチェックボックス項目Data(i).mintchkNm4_X = CInt(strData(2 + 18))
-        gudtチェックボックス項目Data(i).mintchkNm4_Y = CInt(strData(C_担当者F))
-        gudtチェックボックス項目Data(i).mstrchkNm4 = strData(C_担当者T)
+        gudtチェックボックス項目Data(i).mintchkNm4_Y = CInt(strData(1 + 20))
+        gudtチェックボックス項目Data(i).mstrchkNm4 = strData(2 + 20)
 
-        gudtチェックボックス項目Data(i).mblnchkNm5Flag = CBool(strData(C_クラスF))
-        gudtチェックボックス項目Data(i).mintchkNm5_X = CInt(strData(C_クラスT))
-        gudtチェックボックス項目Data(i).mintchkNm5_Y = CInt(strData(C_委託F))
-        gudtチェックボックス項目Data(i).mstrchkNm5 = strData(C_委託T)
+        gudtチェックボックス項目Data(i).mblnchkNm5Flag = CBool(strData(1 + 22))
+        gudtチェックボックス項目Data(i).mintchkNm5_X = CInt(strData(2 + 22))
+        gudtチェックボックス項目Data(i).mintchkNm5_Y = CInt(strData(1 + 24))
+        gudtチェックボックス項目Data(i).mstrchkNm5 = strData(2 + 24)
 
-        gudtチェックボックス項目Data(i).mblnchkNm6Flag = CBool(strData(C_レポートF))
-        gudtチェックボックス項目Data(i).mintchkNm6_X = CInt(strData(C_レポートT))
-        gudtチェックボックス項目Data(i).mintchkNm6_Y = CInt(strData(C_レジF))
-        gudtチェックボックス項目Data(i).mstrchkNm6 = strData(C_レジT)
+        gudtチェックボックス項目Data(i).mblnchkNm6Flag = CBool(strData(1 + 26))
+        gudtチェックボックス項目Data(i).mintchkNm6_X = CInt(strData(2 + 26))
+        gudtチェックボックス項目Data(i).mintchkNm6_Y = CInt(strData(1 + 28))
+        gudtチェックボックス項目Data(i).mstrchkNm6 = strData(2 + 28)
 
     End Sub
     ''' <summary>
@@ -872,18 +870,18 @@ Public Class mFrmSK3003
 
         gudtラジオボックス項目Data(i).mblnchkNm4Flag = CBool(strData(1 + 18))
         gudtラジオボックス項目Data(i).mintchkNm4_X = CInt(strData(2 + 18))
-        gudtラジオボックス項目Data(i).mintchkNm4_Y = CInt(strData(C_担当者F))
-        gudtラジオボックス項目Data(i).mstrchkNm4 = strData(C_担当者T)
+        gudtラジオボックス項目Data(i).mintchkNm4_Y = CInt(strData(1 + 20))
+        gudtラジオボックス項目Data(i).mstrchkNm4 = strData(2 + 20)
 
-        gudtラジオボックス項目Data(i).mblnchkNm5Flag = CBool(strData(C_クラスF))
-        gudtラジオボックス項目Data(i).mintchkNm5_X = CInt(strData(C_クラスT))
-        gudtラジオボックス項目Data(i).mintchkNm5_Y = CInt(strData(C_委託F))
-        gudtラジオボックス項目Data(i).mstrchkNm5 = strData(C_委託T)
+        gudtラジオボックス項目Data(i).mblnchkNm5Flag = CBool(strData(1 + 22))
+        gudtラジオボックス項目Data(i).mintchkNm5_X = CInt(strData(2 + 22))
+        gudtラジオボックス項目Data(i).mintchkNm5_Y = CInt(strData(1 + 24))
+        gudtラジオボックス項目Data(i).mstrchkNm5 = strData(2 + 24)
 
-        gudtラジオボックス項目Data(i).mblnchkNm6Flag = CBool(strData(C_レポートF))
-        gudtラジオボックス項目Data(i).mintchkNm6_X = CInt(strData(C_レポートT))
-        gudtラジオボックス項目Data(i).mintchkNm6_Y = CInt(strData(C_レジF))
-        gudtラジオボックス項目Data(i).mstrchkNm6 = strData(C_レジT)
+        gudtラジオボックス項目Data(i).mblnchkNm6Flag = CBool(strData(1 + 26))
+        gudtラジオボックス項目Data(i).mintchkNm6_X = CInt(strData(2 + 26))
+        gudtラジオボックス項目Data(i).mintchkNm6_Y = CInt(strData(1 + 28))
+        gudtラジオボックス項目Data(i).mstrchkNm6 = strData(2 + 28)
 
     End Sub
 
@@ -919,9 +917,9 @@ Public Class mFrmSK3003
             gudt項目Data(i).mintToTxtFlag = 0
         End If
 
-        ' Index 16 is C_品番. Its InitFrom and InitTo are text (blank and z's), so they are kept as
-        ' trimmed strings instead of going through CLng.
-        If intI = 16 Then
+        ' 品番's InitFrom and InitTo are text (blank and z's), so they are kept as trimmed strings
+        ' instead of going through CLng.
+        If intI = C_品番 Then
             gudt項目Data(i).mstrInitFrom = strData(1 + 12).Trim
             gudt項目Data(i).mstrInitTo = strData(1 + 13).Trim
         Else
@@ -951,7 +949,7 @@ Public Class mFrmSK3003
         Dim wstrSQL As String = ""
         Dim mKEY_SNAME(1) As DataColumn
 
-        mKEY_SNAME(C_基本) = gdtbSname.Columns.Add("MAIN", GetType(Integer))
+        mKEY_SNAME(0) = gdtbSname.Columns.Add("MAIN", GetType(Integer))
         mKEY_SNAME(1) = gdtbSname.Columns.Add("SUB", GetType(Long))
         gdtbSname.PrimaryKey = mKEY_SNAME
 
@@ -1371,8 +1369,8 @@ Public Class mFrmSK3003
 
         intCNT = 0
         ' Index 0 is the bar maximum, here the row count, and index 1 is the current row.
-        gFrmプリント範囲.CntFP.mcntFPintPbar(C_基本) = gdtbMain.Rows.Count
-        gFrmプリント範囲.CntFP.mcntFPintPbar(C_店舗F) = intCNT
+        gFrmプリント範囲.CntFP.mcntFPintPbar(0) = gdtbMain.Rows.Count
+        gFrmプリント範囲.CntFP.mcntFPintPbar(1) = intCNT
 
 
         fncCSV_Write_Item = True
@@ -1381,7 +1379,7 @@ Public Class mFrmSK3003
 
             '****************************************
             intCNT = intCNT + 1
-            gFrmプリント範囲.CntFP.mcntFPintPbar(C_店舗F) = intCNT
+            gFrmプリント範囲.CntFP.mcntFPintPbar(1) = intCNT
             gFrmプリント範囲.CntFP.cntsubFP_Disp(6)
             '****************************************
 
@@ -1393,9 +1391,8 @@ Public Class mFrmSK3003
             ' first test and is written through the store branch.
             If CInt(row("GRUP")) <> 0 And CInt(row("GRUP")) <> 999 And CInt(row("TENPO")) = 99999 Then
                 wstrOut = wstrOut & row("GRUP").ToString() & ","
-                ' Division names sit in gdtbSname under MAIN = 30 (the value of C_レジT), with SUB
-                ' holding the division code.
-                wobjFIND(C_基本) = C_レジT
+                ' Division names sit in gdtbSname under MAIN = 30, with SUB holding the division code.
+                wobjFIND(0) = 30
                 wobjFIND(1) = row("GRUP")
 
                 Dim drw As DataRow = gdtbSname.Rows.Find(wobjFIND)
@@ -1588,7 +1585,7 @@ Public Class mFrmSK3003
 
         Dim mKEY(2) As DataColumn
 
-        mKEY(C_基本) = gdtbMain.Columns.Add("GRUP", GetType(Integer))    '事業部コード'
+        mKEY(0) = gdtbMain.Columns.Add("GRUP", GetType(Integer))    '事業部コード'
         mKEY(1) = gdtbMain.Columns.Add("TENPO", GetType(Integer))          '店舗番号'
         mKEY(2) = gdtbMain.Columns.Add("MAKER", GetType(Integer))          'メーカー番号'
 
@@ -1637,7 +1634,7 @@ Public Class mFrmSK3003
 
         Dim mKEY(1) As DataColumn
 
-        mKEY(C_基本) = gdtbTenpoTotal.Columns.Add("GRUP", GetType(Integer))    '事業部コード'
+        mKEY(0) = gdtbTenpoTotal.Columns.Add("GRUP", GetType(Integer))    '事業部コード'
         mKEY(1) = gdtbTenpoTotal.Columns.Add("TENPO", GetType(Integer))          '店舗番号'
 
         gdtbTenpoTotal.Columns("GRUP").DefaultValue = 0
@@ -1862,13 +1859,13 @@ Public Class mFrmSK3003
         ReDim gobjTenpo.mudtTENPO(0)
 
         With gobjTenpo
-            .mudtTENPO(C_基本).mintKAISYA = gintIni会社
-            .mudtTENPO(C_基本).mintCD = intTenpo
+            .mudtTENPO(0).mintKAISYA = gintIni会社
+            .mudtTENPO(0).mintCD = intTenpo
             wblnRet = gobjTenpo.fnc店舗_get()
 
             '取得OK'
             If wblnRet Then
-                fnc事業部ｺｰﾄﾞ取得 = .mudtTENPO(C_基本).mintGRUP
+                fnc事業部ｺｰﾄﾞ取得 = .mudtTENPO(0).mintGRUP
             Else
                 fnc事業部ｺｰﾄﾞ取得 = 0
             End If
@@ -2225,7 +2222,7 @@ Public Class mFrmSK3003
 
             sub集計明細_共通項目作成()
 
-            .CntFP.mcntFPintPbar(C_店舗F) = 4
+            .CntFP.mcntFPintPbar(1) = 4
             .CntFP.cntsubFP_Disp(6)
 
             With gFrm集計明細
@@ -3034,7 +3031,7 @@ Public Class mFrmSK3003
             mdecRec_Cnt = 0
 
             '一旦数データを0で作成する'
-            If gudt項目Data(C_基本).mintFlag = 1 Then
+            If gudt項目Data(0).mintFlag = 1 Then
                 gobjMaker.mintKaisya = gintIni会社
                 subMainTable_New_Set()
 
