@@ -81,8 +81,7 @@ Public Class RptSK3003_Out
         Me.ReportFooter = CType(Me.Sections.Item("ReportFooter"), DataDynamics.ActiveReports.ReportFooter)
         ' Each control is taken by its position in the section's Controls collection. Reordering
         ' or inserting controls in the .rpx layout silently binds these fields to different
-        ' controls, or throws on the cast. The C_ constants used as indexes below act only as the
-        ' integers 10 to 20 here.
+        ' controls, or throws on the cast.
         Me.lblH19 = CType(GrpHead.Controls(0), DataDynamics.ActiveReports.Label)
         Me.lblH20 = CType(GrpHead.Controls(1), DataDynamics.ActiveReports.Label)
         Me.lblH18 = CType(GrpHead.Controls(2), DataDynamics.ActiveReports.Label)
@@ -93,17 +92,17 @@ Public Class RptSK3003_Out
         Me.lblH5 = CType(GrpHead.Controls(7), DataDynamics.ActiveReports.Label)
         Me.lblH6 = CType(GrpHead.Controls(8), DataDynamics.ActiveReports.Label)
         Me.lblH7 = CType(GrpHead.Controls(9), DataDynamics.ActiveReports.Label)
-        Me.lblH8 = CType(GrpHead.Controls(C_得意先), DataDynamics.ActiveReports.Label)
-        Me.lblH9 = CType(GrpHead.Controls(C_担当者), DataDynamics.ActiveReports.Label)
-        Me.lblH10 = CType(GrpHead.Controls(C_クラス), DataDynamics.ActiveReports.Label)
-        Me.lblH11 = CType(GrpHead.Controls(C_委託), DataDynamics.ActiveReports.Label)
-        Me.lblH12 = CType(GrpHead.Controls(C_レポート), DataDynamics.ActiveReports.Label)
-        Me.lblH13 = CType(GrpHead.Controls(C_レジ), DataDynamics.ActiveReports.Label)
-        Me.lblH14 = CType(GrpHead.Controls(C_品番), DataDynamics.ActiveReports.Label)
-        Me.lblH3 = CType(GrpHead.Controls(C_カラー), DataDynamics.ActiveReports.Label)
-        Me.lblH2 = CType(GrpHead.Controls(C_サイズ), DataDynamics.ActiveReports.Label)
-        Me.lblH1 = CType(GrpHead.Controls(C_季節), DataDynamics.ActiveReports.Label)
-        Me.txtHead = CType(GrpHead.Controls(C_年月日), DataDynamics.ActiveReports.TextBox)
+        Me.lblH8 = CType(GrpHead.Controls(10), DataDynamics.ActiveReports.Label)
+        Me.lblH9 = CType(GrpHead.Controls(11), DataDynamics.ActiveReports.Label)
+        Me.lblH10 = CType(GrpHead.Controls(12), DataDynamics.ActiveReports.Label)
+        Me.lblH11 = CType(GrpHead.Controls(13), DataDynamics.ActiveReports.Label)
+        Me.lblH12 = CType(GrpHead.Controls(14), DataDynamics.ActiveReports.Label)
+        Me.lblH13 = CType(GrpHead.Controls(15), DataDynamics.ActiveReports.Label)
+        Me.lblH14 = CType(GrpHead.Controls(16), DataDynamics.ActiveReports.Label)
+        Me.lblH3 = CType(GrpHead.Controls(17), DataDynamics.ActiveReports.Label)
+        Me.lblH2 = CType(GrpHead.Controls(18), DataDynamics.ActiveReports.Label)
+        Me.lblH1 = CType(GrpHead.Controls(19), DataDynamics.ActiveReports.Label)
+        Me.txtHead = CType(GrpHead.Controls(20), DataDynamics.ActiveReports.TextBox)
         Me.lblDATE = CType(GrpHead.Controls(21), DataDynamics.ActiveReports.Label)
         Me.Label1 = CType(GrpHead.Controls(22), DataDynamics.ActiveReports.Label)
         Me.Label3 = CType(GrpHead.Controls(23), DataDynamics.ActiveReports.Label)
@@ -172,8 +171,7 @@ Public Class RptSK3003_Out
         Me.LineHead = CType(GrpHead.Controls(86), DataDynamics.ActiveReports.Line)
         Me.lbl12 = CType(GrpHead.Controls(87), DataDynamics.ActiveReports.Label)
         Me.lbl11 = CType(GrpHead.Controls(88), DataDynamics.ActiveReports.Label)
-        ' Detail controls are also bound by position. Indexes 10 to 20 reuse the C_ constants as
-        ' plain numbers.
+        ' Detail controls are also bound by position.
         Me.txtMAKER_CD = CType(Detail.Controls(0), DataDynamics.ActiveReports.TextBox)
         Me.txtSUBTITLE = CType(Detail.Controls(1), DataDynamics.ActiveReports.TextBox)
         Me.txtF_URI_KIN = CType(Detail.Controls(2), DataDynamics.ActiveReports.TextBox)
@@ -184,17 +182,17 @@ Public Class RptSK3003_Out
         Me.txtY_URI_KIN = CType(Detail.Controls(7), DataDynamics.ActiveReports.TextBox)
         Me.txtY_URI_G = CType(Detail.Controls(8), DataDynamics.ActiveReports.TextBox)
         Me.txtF_ARA_KIN = CType(Detail.Controls(9), DataDynamics.ActiveReports.TextBox)
-        Me.txtF_URI_G = CType(Detail.Controls(C_得意先), DataDynamics.ActiveReports.TextBox)
-        Me.txtY_ARA_KIN = CType(Detail.Controls(C_担当者), DataDynamics.ActiveReports.TextBox)
-        Me.txtY_ZAIKO_KIN = CType(Detail.Controls(C_クラス), DataDynamics.ActiveReports.TextBox)
-        Me.txtF_URI_KOUSEI = CType(Detail.Controls(C_委託), DataDynamics.ActiveReports.TextBox)
-        Me.TextBox9 = CType(Detail.Controls(C_レポート), DataDynamics.ActiveReports.TextBox)
-        Me.txtF_URI_G_KOUSEI = CType(Detail.Controls(C_レジ), DataDynamics.ActiveReports.TextBox)
-        Me.txtY_URI_G_KOUSEI = CType(Detail.Controls(C_品番), DataDynamics.ActiveReports.TextBox)
-        Me.txtF_G_RITU = CType(Detail.Controls(C_カラー), DataDynamics.ActiveReports.TextBox)
-        Me.txtY_G_RITU = CType(Detail.Controls(C_サイズ), DataDynamics.ActiveReports.TextBox)
-        Me.txtF_ARA_KOUSEI = CType(Detail.Controls(C_季節), DataDynamics.ActiveReports.TextBox)
-        Me.txtY_ARA_KOUSEI = CType(Detail.Controls(C_年月日), DataDynamics.ActiveReports.TextBox)
+        Me.txtF_URI_G = CType(Detail.Controls(10), DataDynamics.ActiveReports.TextBox)
+        Me.txtY_ARA_KIN = CType(Detail.Controls(11), DataDynamics.ActiveReports.TextBox)
+        Me.txtY_ZAIKO_KIN = CType(Detail.Controls(12), DataDynamics.ActiveReports.TextBox)
+        Me.txtF_URI_KOUSEI = CType(Detail.Controls(13), DataDynamics.ActiveReports.TextBox)
+        Me.TextBox9 = CType(Detail.Controls(14), DataDynamics.ActiveReports.TextBox)
+        Me.txtF_URI_G_KOUSEI = CType(Detail.Controls(15), DataDynamics.ActiveReports.TextBox)
+        Me.txtY_URI_G_KOUSEI = CType(Detail.Controls(16), DataDynamics.ActiveReports.TextBox)
+        Me.txtF_G_RITU = CType(Detail.Controls(17), DataDynamics.ActiveReports.TextBox)
+        Me.txtY_G_RITU = CType(Detail.Controls(18), DataDynamics.ActiveReports.TextBox)
+        Me.txtF_ARA_KOUSEI = CType(Detail.Controls(19), DataDynamics.ActiveReports.TextBox)
+        Me.txtY_ARA_KOUSEI = CType(Detail.Controls(20), DataDynamics.ActiveReports.TextBox)
         Me.txtF_ARA_RITU = CType(Detail.Controls(21), DataDynamics.ActiveReports.TextBox)
         Me.txtY_ARA_RITU = CType(Detail.Controls(22), DataDynamics.ActiveReports.TextBox)
         Me.txtY_ZAIKO_KOUSEI = CType(Detail.Controls(23), DataDynamics.ActiveReports.TextBox)
@@ -209,17 +207,17 @@ Public Class RptSK3003_Out
         Me.txtTENPO_F_G_RITU = CType(GrpFTENPO.Controls(7), DataDynamics.ActiveReports.TextBox)
         Me.txtTENPO_Y_URI_G_KOUSEI = CType(GrpFTENPO.Controls(8), DataDynamics.ActiveReports.TextBox)
         Me.txtTENPO_F_URI_G_KOUSEI = CType(GrpFTENPO.Controls(9), DataDynamics.ActiveReports.TextBox)
-        Me.txtTENPO_Y_URI_KOUSEI = CType(GrpFTENPO.Controls(C_得意先), DataDynamics.ActiveReports.TextBox)
-        Me.txtTENPO_F_URI_KOUSEI = CType(GrpFTENPO.Controls(C_担当者), DataDynamics.ActiveReports.TextBox)
-        Me.txtTENPO_Y_ZAIKO_KIN = CType(GrpFTENPO.Controls(C_クラス), DataDynamics.ActiveReports.TextBox)
-        Me.txtTENPO_F_URI_G = CType(GrpFTENPO.Controls(C_委託), DataDynamics.ActiveReports.TextBox)
-        Me.txtTENPO_F_ARA_KIN = CType(GrpFTENPO.Controls(C_レポート), DataDynamics.ActiveReports.TextBox)
-        Me.txtTENPO_Y_URI_G = CType(GrpFTENPO.Controls(C_レジ), DataDynamics.ActiveReports.TextBox)
-        Me.txtTENPO_Y_URI_KIN = CType(GrpFTENPO.Controls(C_品番), DataDynamics.ActiveReports.TextBox)
-        Me.txtTENPO_F_URI_KIN = CType(GrpFTENPO.Controls(C_カラー), DataDynamics.ActiveReports.TextBox)
-        Me.txtTENPO_CD = CType(GrpFTENPO.Controls(C_サイズ), DataDynamics.ActiveReports.TextBox)
-        Me.txtTENPO_NM = CType(GrpFTENPO.Controls(C_季節), DataDynamics.ActiveReports.TextBox)
-        Me.txtF_NM_KEI = CType(GrpFTENPO.Controls(C_年月日), DataDynamics.ActiveReports.TextBox)
+        Me.txtTENPO_Y_URI_KOUSEI = CType(GrpFTENPO.Controls(10), DataDynamics.ActiveReports.TextBox)
+        Me.txtTENPO_F_URI_KOUSEI = CType(GrpFTENPO.Controls(11), DataDynamics.ActiveReports.TextBox)
+        Me.txtTENPO_Y_ZAIKO_KIN = CType(GrpFTENPO.Controls(12), DataDynamics.ActiveReports.TextBox)
+        Me.txtTENPO_F_URI_G = CType(GrpFTENPO.Controls(13), DataDynamics.ActiveReports.TextBox)
+        Me.txtTENPO_F_ARA_KIN = CType(GrpFTENPO.Controls(14), DataDynamics.ActiveReports.TextBox)
+        Me.txtTENPO_Y_URI_G = CType(GrpFTENPO.Controls(15), DataDynamics.ActiveReports.TextBox)
+        Me.txtTENPO_Y_URI_KIN = CType(GrpFTENPO.Controls(16), DataDynamics.ActiveReports.TextBox)
+        Me.txtTENPO_F_URI_KIN = CType(GrpFTENPO.Controls(17), DataDynamics.ActiveReports.TextBox)
+        Me.txtTENPO_CD = CType(GrpFTENPO.Controls(18), DataDynamics.ActiveReports.TextBox)
+        Me.txtTENPO_NM = CType(GrpFTENPO.Controls(19), DataDynamics.ActiveReports.TextBox)
+        Me.txtF_NM_KEI = CType(GrpFTENPO.Controls(20), DataDynamics.ActiveReports.TextBox)
         Me.Line2 = CType(GrpFTENPO.Controls(21), DataDynamics.ActiveReports.Line)
         ' These totals sit in ReportFooter, which DataInitialize hides.
         Me.txtTOTAL_M_ZENNEN = CType(ReportFooter.Controls(0), DataDynamics.ActiveReports.TextBox)
@@ -232,7 +230,7 @@ Public Class RptSK3003_Out
         Me.txtTOTAL_D_KINGAKU = CType(ReportFooter.Controls(7), DataDynamics.ActiveReports.TextBox)
         Me.txtTOTAL_D_KOSU = CType(ReportFooter.Controls(8), DataDynamics.ActiveReports.TextBox)
         Me.Label7 = CType(ReportFooter.Controls(9), DataDynamics.ActiveReports.Label)
-        Me.Line4 = CType(ReportFooter.Controls(C_得意先), DataDynamics.ActiveReports.Line)
+        Me.Line4 = CType(ReportFooter.Controls(10), DataDynamics.ActiveReports.Line)
 
 
     End Sub
@@ -816,14 +814,14 @@ Public Class RptSK3003_Out
 
 #Region "　関数　"
     ''' <summary>
-    ''' Every header label is taken from entry C_店舗 (index 1) of gudt帳票ヘッダー項目Data, whatever grouping
-    ''' the report uses.
+    ''' Every header label is taken from entry 1 of gudt帳票ヘッダー項目Data, whatever grouping the
+    ''' report uses.
     ''' </summary>
     Private Sub subヘッダー項目設定処理()
 
         Dim intGbxIndex As Integer
 
-        intGbxIndex = C_店舗
+        intGbxIndex = 1
 
         lblH1.Text = gudt帳票ヘッダー項目Data(intGbxIndex).mstrHeaderNm1
         lblH2.Text = gudt帳票ヘッダー項目Data(intGbxIndex).mstrHeaderNm2
@@ -1139,8 +1137,7 @@ Public Class RptSK3003_Out
 
                     Case 1
                         ' mintFlag 1 means a From/To range taken from the range form's text boxes.
-                        ' The value C_得意先 (10) means free selection, printed as "自由選択" with no To
-                        ' part.
+                        ' The value 10 means free selection, printed as "自由選択" with no To part.
                         If .gudt項目Data(intI).mintFlag = 1 Then
                             '範囲指定 店舗
                             intJ = intJ + 1
@@ -1157,7 +1154,7 @@ Public Class RptSK3003_Out
                             dtbTitle.Rows.Add(mDataRow)
                         End If
 
-                        If .gudt項目Data(intI).mintFlag = C_得意先 Or .gudt項目Data(intI).mintFlag = C_得意先 Then
+                        If .gudt項目Data(intI).mintFlag = 10 Then
                             '選択指定 店舗
                             intJ = intJ + 1
                             mDataRow = dtbTitle.NewRow
@@ -1242,7 +1239,7 @@ Public Class RptSK3003_Out
 
                             dtbTitle.Rows.Add(mDataRow)
                         End If
-                        If .gudt項目Data(intI).mintFlag = C_得意先 Or .gudt項目Data(intI).mintFlag = C_得意先 Then
+                        If .gudt項目Data(intI).mintFlag = 10 Then
                             '選択指定 部門
                             intJ = intJ + 1
                             mDataRow = dtbTitle.NewRow
@@ -1266,7 +1263,7 @@ Public Class RptSK3003_Out
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
-                        If .gudt項目Data(intI).mintFlag = C_得意先 Or .gudt項目Data(intI).mintFlag = C_得意先 Then
+                        If .gudt項目Data(intI).mintFlag = 10 Then
                             '選択指定 仕入先
                             intJ = intJ + 1
                             mDataRow = dtbTitle.NewRow
@@ -1290,7 +1287,7 @@ Public Class RptSK3003_Out
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
-                        If .gudt項目Data(intI).mintFlag = C_得意先 Or .gudt項目Data(intI).mintFlag = C_得意先 Then
+                        If .gudt項目Data(intI).mintFlag = 10 Then
                             '選択指定 メーカー
                             intJ = intJ + 1
                             mDataRow = dtbTitle.NewRow
@@ -1443,7 +1440,7 @@ Public Class RptSK3003_Out
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
-                        If .gudt項目Data(intI).mintFlag = C_得意先 Or .gudt項目Data(intI).mintFlag = C_得意先 Then
+                        If .gudt項目Data(intI).mintFlag = 10 Then
                             '選択指定 季節
                             intJ = intJ + 1
                             mDataRow = dtbTitle.NewRow
