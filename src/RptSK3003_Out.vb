@@ -477,7 +477,7 @@ Public Class RptSK3003_Out
         Me.Fields("VER").Value = gstrVER
         ' The format "#######0" prints the sequence with no separators and at least one digit, so
         ' 0 prints "0".
-        Me.Fields("SEQ").Value = (Format(gobjCommDB.mintPrintSEQ_999, "#######0"))
+        Me.Fields("SEQ").Value = Format(gobjCommDB.mintPrintSEQ_999, "#######0")
         ' The print time is taken once, when data initialises, so every page shows the same
         ' timestamp.
         Me.Fields("DATE").Value = Format(Now, "印字日時 : yyyy年MM月dd日 HH:mm:ss")
@@ -494,9 +494,6 @@ Public Class RptSK3003_Out
     ''' </summary>
     Private Sub RptSK3003_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
 
-        Dim r1 As Integer = gdtbMain.Columns.Count
-        ' This local i hides the field i, so nothing in FetchData affects the row shading counter.
-        Dim i As Integer
         ' Both keys have two parts, because Rows.Find needs one value per primary key column.
         Dim objFind(1) As Object
         Dim objFind2(1) As Object
@@ -562,16 +559,13 @@ Public Class RptSK3003_Out
             mFindRow = gdtbSname.Rows.Find(objFind)
 
             If mFindRow Is Nothing Then
-                Dim lobjCommDB As clsCommDB.mclsCommDB
-                lobjCommDB = gobjCommDB
                 ' If the name lookup fails and FncGET_MSG returns False, H_TENPO_NM and TENPO_NM
                 ' are not assigned. They keep whatever the previous row put there.
-                If lobjCommDB.FncGET_MSG(87, 87) = True Then
-                    Me.Fields("H_TENPO_NM").Value = lobjCommDB.mstrMsg_1
-                    Me.Fields("TENPO_NM").Value = lobjCommDB.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(87, 87) = True Then
+                    Me.Fields("H_TENPO_NM").Value = gobjCommDB.mstrMsg_1
+                    Me.Fields("TENPO_NM").Value = gobjCommDB.mstrMsg_1
 
                 End If
-                lobjCommDB = Nothing
             Else
                 Me.Fields("H_TENPO_NM").Value = CStr(mFindRow.Item("NM"))
                 Me.Fields("TENPO_NM").Value = CStr(mFindRow.Item("NM"))
@@ -612,14 +606,14 @@ Public Class RptSK3003_Out
 
         If mFindRow Is Nothing Then
             ' A missing total row for this key prints a zero share instead of failing.
-            Me.Fields("F_URI_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("F_URI_KOUSEI").Value = Format(0, "###0.00") & "%"
 
         Else
             ' The share is this row's sales over the total row for the same GRUP and TENPO. For
             ' example, 250,000 / 1,000,000 × 100 prints "25.00%". A zero on either side, or no
             ' total row at all, prints "0.00%" rather than dividing by zero.
             If (CDec(mRow_Main.Item("F_URI_KIN")) = 0) Or (CDec(mFindRow.Item("F_URI_KIN")) = 0) Then
-                Me.Fields("F_URI_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+                Me.Fields("F_URI_KOUSEI").Value = Format(0, "###0.00") & "%"
             Else
                 Me.Fields("F_URI_KOUSEI").Value = Format(CDec(mRow_Main.Item("F_URI_KIN")) / CDec(mFindRow.Item("F_URI_KIN")) * 100, "###0.00") & "%"
             End If
@@ -634,10 +628,10 @@ Public Class RptSK3003_Out
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind2)
 
         If mFindRow Is Nothing Then
-            Me.Fields("F_URI_G_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("F_URI_G_KOUSEI").Value = Format(0, "###0.00") & "%"
         Else
             If (CDec(mRow_Main.Item("F_URI_G")) = 0) Or (CDec(mFindRow.Item("F_URI_G")) = 0) Then
-                Me.Fields("F_URI_G_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+                Me.Fields("F_URI_G_KOUSEI").Value = Format(0, "###0.00") & "%"
             Else
                 Me.Fields("F_URI_G_KOUSEI").Value = Format(CDec(mRow_Main.Item("F_URI_G")) / CDec(mFindRow.Item("F_URI_G")) * 100, "###0.00") & "%"
             End If
@@ -647,7 +641,7 @@ Public Class RptSK3003_Out
         ' The rate is F_URI_G over F_URI_KIN for the same row. For example, 180,000 / 250,000 ×
         ' 100 prints "72.00%". A zero in either value prints "0.00%".
         If (CDec(mRow_Main.Item("F_URI_KIN")) = 0) Or (CDec(mRow_Main.Item("F_URI_G")) = 0) Then
-            Me.Fields("F_G_RITU").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("F_G_RITU").Value = Format(0, "###0.00") & "%"
         Else
             Me.Fields("F_G_RITU").Value = Format(CDec(mRow_Main.Item("F_URI_G")) / CDec(mRow_Main.Item("F_URI_KIN")) * 100, "###0.00") & "%"
         End If
@@ -660,11 +654,11 @@ Public Class RptSK3003_Out
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind2)
         If mFindRow Is Nothing Then
 
-            Me.Fields("F_ARA_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("F_ARA_KOUSEI").Value = Format(0, "###0.00") & "%"
 
         Else
             If (CDec(mRow_Main.Item("F_ARA_KIN")) = 0) Or (CDec(mFindRow.Item("F_ARA_KIN")) = 0) Then
-                Me.Fields("F_ARA_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+                Me.Fields("F_ARA_KOUSEI").Value = Format(0, "###0.00") & "%"
             Else
                 Me.Fields("F_ARA_KOUSEI").Value = Format(CDec(mRow_Main.Item("F_ARA_KIN")) / CDec(mFindRow.Item("F_ARA_KIN")) * 100, "###0.00") & "%"
             End If
@@ -674,7 +668,7 @@ Public Class RptSK3003_Out
         ' The gross profit rate is F_ARA_KIN over F_URI_KIN. For example, 70,000 / 250,000 × 100
         ' prints "28.00%". A loss gives a negative rate, and zero sales print "0.00%".
         If (CDec(mRow_Main.Item("F_URI_KIN")) = 0) Or (CDec(mRow_Main.Item("F_ARA_KIN")) = 0) Then
-            Me.Fields("F_ARA_RITU").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("F_ARA_RITU").Value = Format(0, "###0.00") & "%"
         Else
             Me.Fields("F_ARA_RITU").Value = Format(CDec(mRow_Main.Item("F_ARA_KIN")) / CDec(mRow_Main.Item("F_URI_KIN")) * 100, "###0.00") & "%"
         End If
@@ -688,10 +682,10 @@ Public Class RptSK3003_Out
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind2)
         If mFindRow Is Nothing Then
 
-            Me.Fields("Y_URI_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("Y_URI_KOUSEI").Value = Format(0, "###0.00") & "%"
         Else
             If (CDec(mRow_Main.Item("Y_URI_KIN")) = 0) Or (CDec(mFindRow.Item("Y_URI_KIN")) = 0) Then
-                Me.Fields("Y_URI_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+                Me.Fields("Y_URI_KOUSEI").Value = Format(0, "###0.00") & "%"
             Else
                 Me.Fields("Y_URI_KOUSEI").Value = Format(CDec(mRow_Main.Item("Y_URI_KIN")) / CDec(mFindRow.Item("Y_URI_KIN")) * 100, "###0.00") & "%"
             End If
@@ -705,11 +699,11 @@ Public Class RptSK3003_Out
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind2)
         If mFindRow Is Nothing Then
 
-            Me.Fields("Y_URI_G_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("Y_URI_G_KOUSEI").Value = Format(0, "###0.00") & "%"
 
         Else
             If (CDec(mRow_Main.Item("Y_URI_G")) = 0) Or (CDec(mFindRow.Item("Y_URI_G")) = 0) Then
-                Me.Fields("Y_URI_G_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+                Me.Fields("Y_URI_G_KOUSEI").Value = Format(0, "###0.00") & "%"
             Else
                 Me.Fields("Y_URI_G_KOUSEI").Value = Format(CDec(mRow_Main.Item("Y_URI_G")) / CDec(mFindRow.Item("Y_URI_G")) * 100, "###0.00") & "%"
             End If
@@ -717,7 +711,7 @@ Public Class RptSK3003_Out
 
         ' This is the same rate as F_G_RITU, using the Y_ columns.
         If (CDec(mRow_Main.Item("Y_URI_KIN")) = 0) Or (CDec(mRow_Main.Item("Y_URI_G")) = 0) Then
-            Me.Fields("Y_G_RITU").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("Y_G_RITU").Value = Format(0, "###0.00") & "%"
         Else
             Me.Fields("Y_G_RITU").Value = Format(CDec(mRow_Main.Item("Y_URI_G")) / CDec(mRow_Main.Item("Y_URI_KIN")) * 100, "###0.00") & "%"
         End If
@@ -731,11 +725,11 @@ Public Class RptSK3003_Out
 
         If mFindRow Is Nothing Then
 
-            Me.Fields("Y_ARA_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("Y_ARA_KOUSEI").Value = Format(0, "###0.00") & "%"
 
         Else
             If (CDec(mRow_Main.Item("Y_ARA_KIN")) = 0) Or (CDec(mFindRow.Item("Y_ARA_KIN")) = 0) Then
-                Me.Fields("Y_ARA_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+                Me.Fields("Y_ARA_KOUSEI").Value = Format(0, "###0.00") & "%"
             Else
                 Me.Fields("Y_ARA_KOUSEI").Value = Format(CDec(mRow_Main.Item("Y_ARA_KIN")) / CDec(mFindRow.Item("Y_ARA_KIN")) * 100, "###0.00") & "%"
             End If
@@ -745,7 +739,7 @@ Public Class RptSK3003_Out
         ' This is the same rate as F_ARA_RITU, using the Y_ columns. A zero in either value prints
         ' "0.00%".
         If (CDec(mRow_Main.Item("Y_URI_KIN")) = 0) Or (CDec(mRow_Main.Item("Y_ARA_KIN")) = 0) Then
-            Me.Fields("Y_ARA_RITU").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("Y_ARA_RITU").Value = Format(0, "###0.00") & "%"
         Else
             Me.Fields("Y_ARA_RITU").Value = Format(CDec(mRow_Main.Item("Y_ARA_KIN")) / CDec(mRow_Main.Item("Y_URI_KIN")) * 100, "###0.00") & "%"
         End If
@@ -758,13 +752,13 @@ Public Class RptSK3003_Out
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind2)
         If mFindRow Is Nothing Then
 
-            Me.Fields("Y_ZAIKO_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+            Me.Fields("Y_ZAIKO_KOUSEI").Value = Format(0, "###0.00") & "%"
 
         Else
             ' Stock share is this row's Y_ZAIKO_KIN over the total row's. For example, 40,000 /
             ' 800,000 × 100 prints "5.00%".
             If (CDec(mRow_Main.Item("Y_ZAIKO_KIN")) = 0) Or (CDec(mFindRow.Item("Y_ZAIKO_KIN")) = 0) Then
-                Me.Fields("Y_ZAIKO_KOUSEI").Value = Format(CDec(0), "###0.00") & "%"
+                Me.Fields("Y_ZAIKO_KOUSEI").Value = Format(0, "###0.00") & "%"
             Else
                 Me.Fields("Y_ZAIKO_KOUSEI").Value = Format(CDec(mRow_Main.Item("Y_ZAIKO_KIN")) / CDec(mFindRow.Item("Y_ZAIKO_KIN")) * 100, "###0.00") & "%"
             End If
@@ -874,13 +868,13 @@ Public Class RptSK3003_Out
 
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind)
         If mFindRow Is Nothing Then
-            txtTENPO_F_URI_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_F_URI_KOUSEI.Text = Format(0, "###0.00") & "%"
 
         Else
             ' CDec reads the footer total as printed text, so its format must stay parseable as a
             ' number.
             If (CDec(txtTENPO_F_URI_KIN.Text) = 0) Or (CDec(mFindRow.Item("F_URI_KIN")) = 0) Then
-                txtTENPO_F_URI_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+                txtTENPO_F_URI_KOUSEI.Text = Format(0, "###0.00") & "%"
             Else
                 txtTENPO_F_URI_KOUSEI.Text = Format(CDec(txtTENPO_F_URI_KIN.Text) / CDec(mFindRow.Item("F_URI_KIN")) * 100, "###0.00") & "%"
             End If
@@ -892,10 +886,10 @@ Public Class RptSK3003_Out
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind)
 
         If mFindRow Is Nothing Then
-            txtTENPO_F_URI_G_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_F_URI_G_KOUSEI.Text = Format(0, "###0.00") & "%"
         Else
             If (CDec(txtTENPO_F_URI_G.Text) = 0) Or (CDec(mFindRow.Item("F_URI_G")) = 0) Then
-                txtTENPO_F_URI_G_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+                txtTENPO_F_URI_G_KOUSEI.Text = Format(0, "###0.00") & "%"
             Else
                 txtTENPO_F_URI_G_KOUSEI.Text = Format(CDec(txtTENPO_F_URI_G.Text) / CDec(mFindRow.Item("F_URI_G")) * 100, "###0.00") & "%"
             End If
@@ -904,7 +898,7 @@ Public Class RptSK3003_Out
         ' The rate uses the footer's own totals. For example, 720,000 / 1,000,000 × 100 prints
         ' "72.00%".
         If (CDec(txtTENPO_F_URI_KIN.Text) = 0) Or (CDec(txtTENPO_F_URI_G.Text) = 0) Then
-            txtTENPO_F_G_RITU.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_F_G_RITU.Text = Format(0, "###0.00") & "%"
         Else
             txtTENPO_F_G_RITU.Text = Format(CDec(txtTENPO_F_URI_G.Text) / CDec(txtTENPO_F_URI_KIN.Text) * 100, "###0.00") & "%"
         End If
@@ -915,11 +909,11 @@ Public Class RptSK3003_Out
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind)
 
         If mFindRow Is Nothing Then
-            txtTENPO_F_ARA_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_F_ARA_KOUSEI.Text = Format(0, "###0.00") & "%"
 
         Else
             If (CDec(txtTENPO_F_ARA_KIN.Text) = 0) Or (CDec(mFindRow.Item("F_ARA_KIN")) = 0) Then
-                txtTENPO_F_ARA_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+                txtTENPO_F_ARA_KOUSEI.Text = Format(0, "###0.00") & "%"
             Else
                 txtTENPO_F_ARA_KOUSEI.Text = Format(CDec(txtTENPO_F_ARA_KIN.Text) / CDec(mFindRow.Item("F_ARA_KIN")) * 100, "###0.00") & "%"
             End If
@@ -929,7 +923,7 @@ Public Class RptSK3003_Out
         ' This is the group gross profit rate. For example, 280,000 / 1,000,000 × 100 prints
         ' "28.00%".
         If (CDec(txtTENPO_F_URI_KIN.Text) = 0) Or (CDec(txtTENPO_F_ARA_KIN.Text) = 0) Then
-            txtTENPO_F_ARA_RITU.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_F_ARA_RITU.Text = Format(0, "###0.00") & "%"
         Else
             txtTENPO_F_ARA_RITU.Value = Format(CDec(txtTENPO_F_ARA_KIN.Text) / CDec(txtTENPO_F_URI_KIN.Text) * 100, "###0.00") & "%"
         End If
@@ -940,11 +934,11 @@ Public Class RptSK3003_Out
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind)
 
         If mFindRow Is Nothing Then
-            txtTENPO_Y_URI_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_Y_URI_KOUSEI.Text = Format(0, "###0.00") & "%"
 
         Else
             If (CDec(txtTENPO_Y_URI_KIN.Text) = 0) Or (CDec(mFindRow.Item("Y_URI_KIN")) = 0) Then
-                txtTENPO_Y_URI_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+                txtTENPO_Y_URI_KOUSEI.Text = Format(0, "###0.00") & "%"
             Else
                 txtTENPO_Y_URI_KOUSEI.Text = Format(CDec(txtTENPO_Y_URI_KIN.Text) / CDec(mFindRow.Item("Y_URI_KIN")) * 100, "###0.00") & "%"
             End If
@@ -957,11 +951,11 @@ Public Class RptSK3003_Out
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind)
 
         If mFindRow Is Nothing Then
-            txtTENPO_Y_URI_G_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_Y_URI_G_KOUSEI.Text = Format(0, "###0.00") & "%"
 
         Else
             If (CDec(txtTENPO_Y_URI_G.Text) = 0) Or (CDec(mFindRow.Item("Y_URI_G")) = 0) Then
-                txtTENPO_Y_URI_G_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+                txtTENPO_Y_URI_G_KOUSEI.Text = Format(0, "###0.00") & "%"
             Else
                 txtTENPO_Y_URI_G_KOUSEI.Text = Format(CDec(txtTENPO_Y_URI_G.Text) / CDec(mFindRow.Item("Y_URI_G")) * 100, "###0.00") & "%"
             End If
@@ -969,7 +963,7 @@ Public Class RptSK3003_Out
         End If
 
         If (CDec(txtTENPO_Y_URI_KIN.Text) = 0) Or (CDec(txtTENPO_Y_URI_G.Text) = 0) Then
-            txtTENPO_Y_G_RITU.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_Y_G_RITU.Text = Format(0, "###0.00") & "%"
         Else
             txtTENPO_Y_G_RITU.Text = Format(CDec(txtTENPO_Y_URI_G.Text) / CDec(txtTENPO_Y_URI_KIN.Text) * 100, "###0.00") & "%"
         End If
@@ -980,11 +974,11 @@ Public Class RptSK3003_Out
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind)
 
         If mFindRow Is Nothing Then
-            txtTENPO_Y_ARA_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_Y_ARA_KOUSEI.Text = Format(0, "###0.00") & "%"
 
         Else
             If (CDec(txtTENPO_Y_ARA_KIN.Text) = 0) Or (CDec(mFindRow.Item("Y_ARA_KIN")) = 0) Then
-                txtTENPO_Y_ARA_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+                txtTENPO_Y_ARA_KOUSEI.Text = Format(0, "###0.00") & "%"
             Else
                 txtTENPO_Y_ARA_KOUSEI.Text = Format(CDec(txtTENPO_Y_ARA_KIN.Text) / CDec(mFindRow.Item("Y_ARA_KIN")) * 100, "###0.00") & "%"
             End If
@@ -992,7 +986,7 @@ Public Class RptSK3003_Out
 
         ' This is the same rule for the Y_ totals. A zero in either value prints "0.00%".
         If (CDec(txtTENPO_Y_URI_KIN.Text) = 0) Or (CDec(txtTENPO_Y_ARA_KIN.Text) = 0) Then
-            txtTENPO_Y_ARA_RITU.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_Y_ARA_RITU.Text = Format(0, "###0.00") & "%"
         Else
             txtTENPO_Y_ARA_RITU.Text = Format(CDec(txtTENPO_Y_ARA_KIN.Text) / CDec(txtTENPO_Y_URI_KIN.Text) * 100, "###0.00") & "%"
         End If
@@ -1002,11 +996,11 @@ Public Class RptSK3003_Out
 
         mFindRow = gdtbTenpoTotal.Rows.Find(objFind)
         If mFindRow Is Nothing Then
-            txtTENPO_Y_ZAIKO_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+            txtTENPO_Y_ZAIKO_KOUSEI.Text = Format(0, "###0.00") & "%"
 
         Else
             If (CDec(txtTENPO_Y_ZAIKO_KIN.Text) = 0) Or (CDec(mFindRow.Item("Y_ZAIKO_KIN")) = 0) Then
-                txtTENPO_Y_ZAIKO_KOUSEI.Text = Format(CDec(0), "###0.00") & "%"
+                txtTENPO_Y_ZAIKO_KOUSEI.Text = Format(0, "###0.00") & "%"
             Else
                 txtTENPO_Y_ZAIKO_KOUSEI.Text = Format(CDec(txtTENPO_Y_ZAIKO_KIN.Text) / CDec(mFindRow.Item("Y_ZAIKO_KIN")) * 100, "###0.00") & "%"
             End If
@@ -1145,8 +1139,8 @@ Public Class RptSK3003_Out
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             ' Asterisks are removed from the item name before it is printed.
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt店舗From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt店舗To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt店舗From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt店舗To.Text
                             ' TOFLAG 1 makes Sub検索条件設定 show the Kara label and the To value. Any
                             ' other value shows only the From text.
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
@@ -1177,8 +1171,8 @@ Public Class RptSK3003_Out
                                 mDataRow = dtbTitle.NewRow
                                 mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                                 mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                                mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt年月From, TextBox).Text
-                                mDataRow.Item("TO") = CType(gFrmプリント範囲.txt年月To, TextBox).Text
+                                mDataRow.Item("FROM") = gFrmプリント範囲.txt年月From.Text
+                                mDataRow.Item("TO") = gFrmプリント範囲.txt年月To.Text
                                 mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
 
                                 dtbTitle.Rows.Add(mDataRow)
@@ -1192,8 +1186,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt日付From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt日付To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt日付From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt日付To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
 
                             dtbTitle.Rows.Add(mDataRow)
@@ -1206,8 +1200,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt大分類From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt大分類To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt大分類From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt大分類To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
 
                             dtbTitle.Rows.Add(mDataRow)
@@ -1219,8 +1213,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt分類From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt分類To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt分類From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt分類To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
 
                             dtbTitle.Rows.Add(mDataRow)
@@ -1233,8 +1227,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt部門From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt部門To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt部門From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt部門To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
 
                             dtbTitle.Rows.Add(mDataRow)
@@ -1258,8 +1252,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt仕入先From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt仕入先To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt仕入先From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt仕入先To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1282,8 +1276,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txtメーカーFrom, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txtメーカーTo, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txtメーカーFrom.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txtメーカーTo.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1306,8 +1300,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt商品From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt商品To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt商品From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt商品To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1319,8 +1313,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt得意先From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt得意先To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt得意先From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt得意先To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1332,8 +1326,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt担当者From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt担当者To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt担当者From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt担当者To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1345,8 +1339,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txtクラスFrom, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txtクラスTo, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txtクラスFrom.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txtクラスTo.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1358,8 +1352,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt委託From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt委託To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt委託From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt委託To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1371,8 +1365,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txtレポートFrom, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txtレポートTo, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txtレポートFrom.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txtレポートTo.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1384,8 +1378,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txtレジFrom, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txtレジTo, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txtレジFrom.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txtレジTo.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1397,8 +1391,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt品番From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt品番to, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt品番From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt品番to.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1410,8 +1404,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txtカラーFrom, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txtカラーTo, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txtカラーFrom.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txtカラーTo.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1422,8 +1416,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txtサイズFrom, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txtサイズTo, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txtサイズFrom.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txtサイズTo.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1435,8 +1429,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt季節From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt季節To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt季節From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt季節To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If
@@ -1459,8 +1453,8 @@ Public Class RptSK3003_Out
                             mDataRow = dtbTitle.NewRow
                             mDataRow.Item("POSY") = .gudt項目Data(intI).mintPosY
                             mDataRow.Item("NAME") = Replace(.gudt項目Data(intI).mstrName, "*", "")
-                            mDataRow.Item("FROM") = CType(gFrmプリント範囲.txt年月日From, TextBox).Text
-                            mDataRow.Item("TO") = CType(gFrmプリント範囲.txt年月日To, TextBox).Text
+                            mDataRow.Item("FROM") = gFrmプリント範囲.txt年月日From.Text
+                            mDataRow.Item("TO") = gFrmプリント範囲.txt年月日To.Text
                             mDataRow.Item("TOFLAG") = .gudt項目Data(intI).mintToTxtFlag
                             dtbTitle.Rows.Add(mDataRow)
                         End If

@@ -1172,8 +1172,6 @@ Public Class mFrmSK3003
     ''' and every data line were written.
     ''' </summary>
     Private Sub subＣＳＶ書出処理()
-        Dim i As Integer
-        Dim strName As String
 
         '処理中メッセージ'
         With gobjCommDB
@@ -1201,12 +1199,9 @@ Public Class mFrmSK3003
 
         gobjCommDB.pfcCSV_Write_Main()
 
-        strName = gobjCommDB.mstrCSV_Write_File_Name
-        i = gobjCommDB.mintCSV_Write_Status
-
         '出力するファイル名'
 
-        Select Case i
+        Select Case gobjCommDB.mintCSV_Write_Status
             Case 0
                 If fncCSV_Write_Head() Then
                     If fncCSV_Write_Item() Then
@@ -1349,23 +1344,17 @@ Public Class mFrmSK3003
 
         Dim row As DataRow
 
-        Dim intMax As Integer
         Dim intCNT As Integer = 0
 
         Dim wobjFIND As Object()
-        Dim wobjFIND_Sname As Object()
         Dim wobjFIND_Tenpo As Object()
 
-        Dim wstrFileHead As String
         Dim wstrOut As String
 
         Dim wdecTotal_Kei As Decimal
 
-        wobjFIND_Sname = New Object(0) {}
         wobjFIND_Tenpo = New Object(1) {}
         wobjFIND = New Object(1) {}
-
-        intMax = gdtbMain.Columns.Count
 
         intCNT = 0
         ' Index 0 is the bar maximum, here the row count, and index 1 is the current row.
@@ -1428,11 +1417,11 @@ Public Class mFrmSK3003
             Dim dtRowT As DataRow = gdtbTenpoTotal.Rows.Find(wobjFIND_Tenpo)
 
             If dtRowT Is Nothing Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             ElseIf CDec(row("F_URI_KIN")) = 0D Or CDec(dtRowT("F_URI_KIN")) = 0D Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             Else
-                wstrOut = wstrOut & Format(CDec(row("F_URI_KIN")) / CDec(dtRowT("F_URI_KIN")) * CDec(100), "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(CDec(row("F_URI_KIN")) / CDec(dtRowT("F_URI_KIN")) * 100, "###0.00") & ","
             End If
 
             ' This cost block must follow the same gintIni下代表示 test as fncCSV_Write_Title.
@@ -1446,17 +1435,17 @@ Public Class mFrmSK3003
                 dtRowT = gdtbTenpoTotal.Rows.Find(wobjFIND_Tenpo)
 
                 If dtRowT Is Nothing Then
-                    wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                    wstrOut = wstrOut & Format(0, "###0.00") & ","
                 ElseIf CDec(row("F_URI_G")) = 0D Or CDec(dtRowT("F_URI_G")) = 0D Then
-                    wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                    wstrOut = wstrOut & Format(0, "###0.00") & ","
                 Else
-                    wstrOut = wstrOut & Format(CDec(row("F_URI_G")) / CDec(dtRowT("F_URI_G")) * CDec(100), "###0.00").ToString() & ","
+                    wstrOut = wstrOut & Format(CDec(row("F_URI_G")) / CDec(dtRowT("F_URI_G")) * 100, "###0.00") & ","
                 End If
 
                 If CDec(row("F_URI_KIN")) = 0D Or CDec(row("F_URI_G")) = 0D Then
-                    wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                    wstrOut = wstrOut & Format(0, "###0.00") & ","
                 Else
-                    wstrOut = wstrOut & Format(CDec(row("F_URI_G")) / CDec(row("F_URI_KIN")) * CDec(100), "###0.00").ToString() & ","
+                    wstrOut = wstrOut & Format(CDec(row("F_URI_G")) / CDec(row("F_URI_KIN")) * 100, "###0.00") & ","
                 End If
 
             End If
@@ -1468,17 +1457,17 @@ Public Class mFrmSK3003
             dtRowT = gdtbTenpoTotal.Rows.Find(wobjFIND_Tenpo)
 
             If dtRowT Is Nothing Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             ElseIf CDec(row("F_ARA_KIN")) = 0D Or CDec(dtRowT("F_ARA_KIN")) = 0D Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             Else
-                wstrOut = wstrOut & Format(CDec(row("F_ARA_KIN")) / CDec(dtRowT("F_ARA_KIN")) * CDec(100), "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(CDec(row("F_ARA_KIN")) / CDec(dtRowT("F_ARA_KIN")) * 100, "###0.00") & ","
             End If
 
             If CDec(row("F_URI_KIN")) = 0D Or CDec(row("F_ARA_KIN")) = 0D Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             Else
-                wstrOut = wstrOut & Format(CDec(row("F_ARA_KIN")) / CDec(row("F_URI_KIN")) * CDec(100), "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(CDec(row("F_ARA_KIN")) / CDec(row("F_URI_KIN")) * 100, "###0.00") & ","
             End If
 
             wstrOut = wstrOut & row("Y_URI_KIN").ToString() & ","
@@ -1488,11 +1477,11 @@ Public Class mFrmSK3003
             dtRowT = gdtbTenpoTotal.Rows.Find(wobjFIND_Tenpo)
 
             If dtRowT Is Nothing Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             ElseIf CDec(row("Y_URI_KIN")) = 0D Or CDec(dtRowT("Y_URI_KIN")) = 0D Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             Else
-                wstrOut = wstrOut & Format(CDec(row("Y_URI_KIN")) / CDec(dtRowT("Y_URI_KIN")) * CDec(100), "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(CDec(row("Y_URI_KIN")) / CDec(dtRowT("Y_URI_KIN")) * 100, "###0.00") & ","
             End If
 
             If gintIni下代表示 <> 0 Then
@@ -1504,17 +1493,17 @@ Public Class mFrmSK3003
                 dtRowT = gdtbTenpoTotal.Rows.Find(wobjFIND_Tenpo)
 
                 If dtRowT Is Nothing Then
-                    wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                    wstrOut = wstrOut & Format(0, "###0.00") & ","
                 ElseIf CDec(row("Y_URI_G")) = 0D Or CDec(dtRowT("Y_URI_G")) = 0D Then
-                    wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                    wstrOut = wstrOut & Format(0, "###0.00") & ","
                 Else
-                    wstrOut = wstrOut & Format(CDec(row("Y_URI_G")) / CDec(dtRowT("Y_URI_G")) * CDec(100), "###0.00").ToString() & ","
+                    wstrOut = wstrOut & Format(CDec(row("Y_URI_G")) / CDec(dtRowT("Y_URI_G")) * 100, "###0.00") & ","
                 End If
 
                 If CDec(row("Y_URI_KIN")) = 0D Or CDec(row("Y_URI_G")) = 0D Then
-                    wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                    wstrOut = wstrOut & Format(0, "###0.00") & ","
                 Else
-                    wstrOut = wstrOut & Format(CDec(row("Y_URI_G")) / CDec(row("Y_URI_KIN")) * CDec(100), "###0.00").ToString() & ","
+                    wstrOut = wstrOut & Format(CDec(row("Y_URI_G")) / CDec(row("Y_URI_KIN")) * 100, "###0.00") & ","
                 End If
 
             End If
@@ -1526,17 +1515,17 @@ Public Class mFrmSK3003
             dtRowT = gdtbTenpoTotal.Rows.Find(wobjFIND_Tenpo)
 
             If dtRowT Is Nothing Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             ElseIf CDec(row("Y_ARA_KIN")) = 0D Or CDec(dtRowT("Y_ARA_KIN")) = 0D Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             Else
-                wstrOut = wstrOut & Format(CDec(row("Y_ARA_KIN")) / CDec(dtRowT("Y_ARA_KIN")) * CDec(100), "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(CDec(row("Y_ARA_KIN")) / CDec(dtRowT("Y_ARA_KIN")) * 100, "###0.00") & ","
             End If
 
             If CDec(row("Y_URI_KIN")) = 0D Or CDec(row("Y_ARA_KIN")) = 0D Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             Else
-                wstrOut = wstrOut & Format(CDec(row("Y_ARA_KIN")) / CDec(row("Y_URI_KIN")) * CDec(100), "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(CDec(row("Y_ARA_KIN")) / CDec(row("Y_URI_KIN")) * 100, "###0.00") & ","
             End If
 
             wstrOut = wstrOut & row("Y_ZAIKO_KIN").ToString() & ","
@@ -1546,11 +1535,11 @@ Public Class mFrmSK3003
             dtRowT = gdtbTenpoTotal.Rows.Find(wobjFIND_Tenpo)
 
             If dtRowT Is Nothing Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             ElseIf CDec(row("Y_ZAIKO_KIN")) = 0D Or CDec(dtRowT("Y_ZAIKO_KIN")) = 0D Then
-                wstrOut = wstrOut & Format(0, "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(0, "###0.00") & ","
             Else
-                wstrOut = wstrOut & Format(CDec(row("Y_ZAIKO_KIN")) / CDec(dtRowT("Y_ZAIKO_KIN")) * CDec(100), "###0.00").ToString() & ","
+                wstrOut = wstrOut & Format(CDec(row("Y_ZAIKO_KIN")) / CDec(dtRowT("Y_ZAIKO_KIN")) * 100, "###0.00") & ","
             End If
 
             ' Stops at the first line that fails to write and returns False. subＣＳＶ書出処理 then
@@ -2074,7 +2063,7 @@ Public Class mFrmSK3003
                 If fnc実行条件チェック() Then
                     subプリント実行処理()
 
-                    If CDec(mdecRec_Cnt) > 0 Then
+                    If mdecRec_Cnt > 0 Then
                         gintPrintType = 1        'プレビュー'
                         wFrmPrint.ShowDialog()
                         wFrmPrint = Nothing
@@ -2085,7 +2074,7 @@ Public Class mFrmSK3003
                 If fnc実行条件チェック() Then
                     subプリント実行処理()
 
-                    If CDec(mdecRec_Cnt) > 0 Then
+                    If mdecRec_Cnt > 0 Then
                         gintPrintType = 2        '即印刷'
                         wFrmPrint.ShowDialog()
                         wFrmPrint = Nothing
@@ -2099,7 +2088,7 @@ Public Class mFrmSK3003
 
                     subプリント実行処理()
 
-                    If CDec(mdecRec_Cnt) > 0 Then
+                    If mdecRec_Cnt > 0 Then
                         With gobjCommDB
                             If .FncGET_MSG(28, 28) Then
                                 gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
@@ -2120,9 +2109,7 @@ Public Class mFrmSK3003
                         End If
 
                     Else
-                        With gobjCommDB
-                            gFrmプリント範囲.CntFP.mcntFPstrMsg = ""
-                        End With
+                        gFrmプリント範囲.CntFP.mcntFPstrMsg = ""
                         gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
 
                     End If
@@ -2135,7 +2122,7 @@ Public Class mFrmSK3003
                 If fnc実行条件チェック() Then
                     subプリント実行処理()
 
-                    If CDec(mdecRec_Cnt) > 0 Then
+                    If mdecRec_Cnt > 0 Then
                         subＣＳＶ書出処理()
 
                     Else
@@ -2147,7 +2134,6 @@ Public Class mFrmSK3003
                 End If
 
         End Select
-        e = Nothing
     End Sub
 
     ''' <summary>
@@ -2942,10 +2928,9 @@ Public Class mFrmSK3003
 
         gobjCommDB.pfcCSV_Write_Main()
 
-        Dim wstrName As String = gobjCommDB.mstrCSV_Write_File_Name
-        Dim winti As Integer = gobjCommDB.mintCSV_Write_Status
+        Dim wintStatus As Integer = gobjCommDB.mintCSV_Write_Status
 
-        Select Case winti
+        Select Case wintStatus
             Case 0  '開く'
                 '出力するファイル名'
                 With gobjCommDB
@@ -2980,7 +2965,7 @@ Public Class mFrmSK3003
                 gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
         End Select
 
-        subPDFFile_Out = winti
+        subPDFFile_Out = wintStatus
 
     End Function
 
@@ -3064,7 +3049,7 @@ Public Class mFrmSK3003
 
             ' No output rows shows message 15, returns focus to the first editable field and
             ' resets the progress bar. The callers then skip output because the count is 0.
-            If CDec(mdecRec_Cnt) = 0 Then
+            If mdecRec_Cnt = 0 Then
                 With gobjCommDB
                     If .FncGET_MSG(15, 15) Then
                         MsgBox(.mstrMsg_1)
@@ -3116,7 +3101,6 @@ Public Class mFrmSK3003
                 wstrSort = "GRUP ASC, TENPO ASC, F_URI_KIN ASC"
         End Select
 
-        Dim wstrSort2 As String
         Dim wdv1 As DataView = gdtbMain.DefaultView
         wdtbSort1 = gdtbMain.Clone
         wdv1.Sort = wstrSort
@@ -3251,15 +3235,6 @@ Public Class mFrmSK3003
 
         gdtbMain.Clear()
         gdtbMain = wdtbOut
-
-        wstrSort2 = ""
-
-        Select Case gintRbnFlag1
-            Case 1
-                wstrSort = "GRUP ASC, TENPO ASC, F_URI_KIN DESC "
-            Case 2
-                wstrSort = "GRUP ASC, TENPO ASC, F_URI_KIN ASC"
-        End Select
 
         wdv2 = gdtbMain.DefaultView
         wdtbSort2 = gdtbMain.Clone
