@@ -33,7 +33,7 @@ Public Class RptSK3003_Out
     ''' <summary>
     ''' This is the detail shading counter. DataInitialize resets it to 0 before the first row.
     ''' </summary>
-    Private i As Integer = 1
+    Private mintDetailCnt As Integer = 1
     Private mintGyo As Integer
     Private mintDataMax As Integer
     ''' <summary>
@@ -41,7 +41,7 @@ Public Class RptSK3003_Out
     ''' many rows. Rows added to gdtbMain after construction are never printed, and rows removed
     ''' make Rows(mintI) throw.
     ''' </summary>
-    Private mintDitailMax As Integer = gdtbMain.Rows.Count
+    Private mintDetailMax As Integer = gdtbMain.Rows.Count
     Private mintMaxPage As Integer
     Private mintPage As Integer
     Private mbln1LinePrint As Boolean
@@ -469,7 +469,7 @@ Public Class RptSK3003_Out
 
         'データポイントセット
 
-        i = 0
+        mintDetailCnt = 0
         mintPage = 0
         mintGyo = 0
         mbln1LinePrint = True
@@ -484,7 +484,7 @@ Public Class RptSK3003_Out
 
         ' Slot 0 of the progress bar holds the maximum, and slot 1 holds the current row in
         ' FetchData.
-        gcntFP.mcntFPintPbar(0) = mintDitailMax
+        gcntFP.mcntFPintPbar(0) = mintDetailMax
 
     End Sub
 
@@ -492,16 +492,16 @@ Public Class RptSK3003_Out
     ''' Each call loads the next gdtbMain row into the report fields. It prints shares of the GRUP
     ''' and TENPO total from gdtbTenpoTotal, along with cost and profit rates.
     ''' </summary>
-    Private Sub RptSK3003_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
+    Private Sub RptSK3003_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
 
         ' Both keys have two parts, because Rows.Find needs one value per primary key column.
         Dim objFind(1) As Object
         Dim objFind2(1) As Object
         Dim mFindRow As DataRow
 
-        ' mintI runs from 0 to mintDitailMax - 1. With an empty gdtbMain the first call sets EOF,
+        ' mintI runs from 0 to mintDetailMax - 1. With an empty gdtbMain the first call sets EOF,
         ' and the report prints with no detail rows.
-        If mintI > mintDitailMax - 1 Then
+        If mintI > mintDetailMax - 1 Then
 
             eArgs.EOF = True
 
@@ -768,7 +768,7 @@ Public Class RptSK3003_Out
         ' row to be fetched again.
         mintI = mintI + 1
 
-        ' The progress bar maximum was set to mintDitailMax in DataInitialize, so this value
+        ' The progress bar maximum was set to mintDetailMax in DataInitialize, so this value
         ' reaches the maximum on the last row.
         gcntFP.mcntFPintPbar(1) = mintI
 
@@ -789,16 +789,16 @@ Public Class RptSK3003_Out
         Detail.AddBookmark("(事業所：" & Mid(txtTENPO_KEY.Text, 1, 3) & ")\(店舗：" & Mid(txtTENPO_KEY.Text, 4, 5) & ")" & lblH_TENPO_NM.Text & "\(ﾌﾞﾗﾝﾄﾞ：" & _
                            txtMAKER_CD.Text & ")" & txtMAKER_NM.Text)
 
-        ' The field i counts detail rows for shading. DataInitialize sets it to 0, so the 1st, 3rd
+        ' mintDetailCnt counts detail rows for shading. DataInitialize sets it to 0, so the 1st, 3rd
         ' and 5th rows print Gainsboro. It is never reset per group, so the banding runs on across
         ' store breaks.
-        If i Mod 2 = 0 Then
+        If mintDetailCnt Mod 2 = 0 Then
             Detail.BackColor = System.Drawing.Color.Gainsboro
         Else
             ' Nothing for the Color structure is Color.Empty, which leaves the row with no fill.
             Detail.BackColor = Nothing
         End If
-        i = i + 1
+        mintDetailCnt = mintDetailCnt + 1
 
     End Sub
 
@@ -1027,7 +1027,7 @@ Public Class RptSK3003_Out
 
         '指定した順に並び替える処理
         '①コントロールテーブル作成
-        subdtbTilet_New_Set(mdtbTitle)
+        subdtbTitle_New_Set(mdtbTitle)
         ' -1 means no criteria. Sub検索条件格納 adds one for each row it creates, so it ends as the
         ' index of the last row.
         intMaxCNT = -1
@@ -1098,7 +1098,7 @@ Public Class RptSK3003_Out
 
     End Sub
     'コントロールテーブル作成処理
-    Private Sub subdtbTilet_New_Set(ByRef dtbtitle As DataTable)
+    Private Sub subdtbTitle_New_Set(ByRef dtbtitle As DataTable)
         ' The column is named "To" but rows write Item("TO"). DataTable column lookup ignores case
         ' when no other column differs only by case, so both names reach the same column. Adding a
         ' second column named "TO" would break that.

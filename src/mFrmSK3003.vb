@@ -495,14 +495,14 @@ Public Class mFrmSK3003
             If .gudtラジオボックス項目Data(2).mintFlag = 1 Then
                 ' In VB a Nothing string compares equal to "", so an empty argument takes this
                 ' branch.
-                If gudtCommandData(1).mstrConnand = Nothing Then
+                If gudtCommandData(1).mstrCommand = Nothing Then
                     .gudtラジオボックス項目Data(2).mblnchkNm6_Chk = True
-                ElseIf IsNumeric(gudtCommandData(1).mstrConnand) = False Then
+                ElseIf IsNumeric(gudtCommandData(1).mstrCommand) = False Then
                     .gudtラジオボックス項目Data(2).mblnchkNm6_Chk = True
-                ElseIf CInt(gudtCommandData(1).mstrConnand) = 0 Then
+                ElseIf CInt(gudtCommandData(1).mstrCommand) = 0 Then
                     .gudtラジオボックス項目Data(2).mblnchkNm6_Chk = True
                 Else
-                    Select Case CInt(gudtCommandData(1).mstrConnand)
+                    Select Case CInt(gudtCommandData(1).mstrCommand)
                         Case 1
                             .gudtラジオボックス項目Data(2).mblnchkNm1_Chk = True
                         Case 2
@@ -731,15 +731,15 @@ Public Class mFrmSK3003
         For i = 0 To strData.GetUpperBound(0)
             Select Case i
                 Case 0
-                    gudtCommandData(1).mstrConnand = strData(0)
+                    gudtCommandData(1).mstrCommand = strData(0)
                 Case 1
-                    gudtCommandData(2).mstrConnand = strData(1)
+                    gudtCommandData(2).mstrCommand = strData(1)
                 Case 2
-                    gudtCommandData(3).mstrConnand = strData(2)
+                    gudtCommandData(3).mstrCommand = strData(2)
                 Case 3
-                    gudtCommandData(4).mstrConnand = strData(3)
+                    gudtCommandData(4).mstrCommand = strData(3)
                 Case 4
-                    gudtCommandData(5).mstrConnand = strData(4)
+                    gudtCommandData(5).mstrCommand = strData(4)
             End Select
         Next
 

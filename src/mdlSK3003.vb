@@ -105,7 +105,7 @@ Public Module mdlSK3003
 
     ''' <summary>One comma-separated value of the command line.</summary>
     Public Structure udtCommandData
-        Dim mstrConnand As String
+        Dim mstrCommand As String
     End Structure
 
     ''' <summary>The amounts of one aggregation row on their way into gdtbMain and gdtbTenpoTotal.</summary>

@@ -39,7 +39,7 @@ Public Class DialogTests
     Public Sub FirstArgument_PreselectsThePeriod()
         Dim wblnChecked As Boolean
         For Each wstrArg As String In {"3", "x"}
-            Dim wRun As New ProgramRun With {.AfterLoad = Sub() gudtCommandData(1).mstrConnand = wstrArg}
+            Dim wRun As New ProgramRun With {.AfterLoad = Sub() gudtCommandData(1).mstrCommand = wstrArg}
             fncRun(wRun, Sub() wblnChecked = If(wstrArg = "3", gFrmプリント範囲.rbn2_3, gFrmプリント範囲.rbn2_6).Checked)
             Assert.That(wblnChecked, [Is].True, wstrArg)
         Next
