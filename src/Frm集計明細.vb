@@ -1,9 +1,10 @@
 ''' <summary>
 ''' The aggregation form. The caller resets the parameters with subPara_new, sets the slots and
 ''' calls ShowDialog; once the form is visible, the first tick of tmr集計 totals sales (URTZM) and
-''' current stock (ZAIKO) per store and brand (SYOHN.MAKER) into a new gudtOutTable_1 and closes the
-''' form. Under Mono a reused dialog raises Load and Shown only on its first ShowDialog, and a Close
-''' from Load does not end the dialog under a window manager; the tick runs inside the dialog's loop.
+''' current stock (ZAIKO) per store and brand (SYOHN.MAKER) into a new gudtOutTable_1 and ends the
+''' dialog. Under Mono a reused dialog raises Load and Shown only on its first ShowDialog, and a Close
+''' is ignored while the window manager has not yet activated the dialog, so the tick runs inside the
+''' dialog's loop and ends it through DialogResult.
 ''' </summary>
 Public Class Frm集計明細
 
@@ -147,7 +148,7 @@ Public Class Frm集計明細
 
     ''' <summary>
     ''' Runs once per ShowDialog. A failure leaves an empty result, so the caller never adds the
-    ''' rows of an earlier run again, and the form always closes.
+    ''' rows of an earlier run again, and the dialog always ends.
     ''' </summary>
     Private Sub tmr集計_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmr集計.Tick
 
@@ -159,7 +160,7 @@ Public Class Frm集計明細
             MsgBox(ex.Message)
         End Try
 
-        Me.Close()
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 
